@@ -1,0 +1,83 @@
+Imports System.Threading
+Imports System.Runtime.InteropServices
+Imports NationalInstruments
+Imports System.ComponentModel
+Imports System.Drawing.Printing
+Imports iTextSharp.text
+Imports iTextSharp.text.pdf
+Imports Utilities
+Imports Microsoft.VisualBasic.DateAndTime
+
+
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Public Class UC_Diagnostics
+    Inherits System.Windows.Forms.UserControl
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    Friend WithEvents LabelFPSC5 As System.Windows.Forms.Label
+    Friend WithEvents LabelFPSC1 As System.Windows.Forms.Label
+    Friend WithEvents Label70 As System.Windows.Forms.Label
+    Friend WithEvents TabPageCRFT As System.Windows.Forms.TabPage
+    Friend WithEvents ButtonHeadUpdate As System.Windows.Forms.Button
+    Friend WithEvents ButtonGatherInfo As System.Windows.Forms.Button
+    Friend WithEvents ButtonCopySupportToClip As System.Windows.Forms.Button
+    Friend WithEvents TextBoxSupportInformation As System.Windows.Forms.TextBox
+    Friend WithEvents CheckBoxCanResize As System.Windows.Forms.CheckBox
+    Friend WithEvents DataGridViewTextBoxColumn1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents HdrText As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn3 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn4 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn5 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn6 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn7 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumnMaxRateCooling As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents MinRateCooling As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents MaxRateHeating As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents MinRateHeating As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NumericUpDownMaxRateHeadHeating As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label62 As System.Windows.Forms.Label
+    Friend WithEvents Head As System.Windows.Forms.DataGridViewTextBoxColumn
+    ''' <summary>
+    ''' This column field hides System.Version within the class in the same way, so a version value
+    ''' declared here must be written as System.Version.
+    ''' </summary>
+    Friend WithEvents Version As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents X2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents X As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents C As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents MinTemp As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents MaxTemp As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents MaxRateCool As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents MaxRateHeat As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Label63 As System.Windows.Forms.Label
+    Friend WithEvents NumericUpDownStatus As System.Windows.Forms.NumericUpDown
+    Friend WithEvents NumericUpDownMiscCmd As System.Windows.Forms.NumericUpDown
+    Friend WithEvents ButtonMiscCommand As System.Windows.Forms.Button
+    Friend WithEvents Label64 As System.Windows.Forms.Label
+    Friend WithEvents NumericUpDownSentD As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label65 As System.Windows.Forms.Label
+
+    ''' <summary>
+    ''' This field is not declared WithEvents, unlike the controls above, so no Handles clause can
+    ''' bind to it. Any handler for it must be attached with AddHandler and removed with
+    ''' RemoveHandler.
+    ''' </summary>
+    Private txtData As TextBox
+
+    ''' <summary>
+    ''' Also declared without WithEvents, so its events are only reachable through AddHandler.
+    ''' </summary>
+    Private LblAddrs As Windows.Forms.Label
+
+
+    ''' <summary>
+    ''' RaiseEvent does nothing when no handler is attached, so raising this event is harmless when
+    ''' the control is hosted without a listener. Handlers must match the signature of
+    ''' ReconnectCRF1Delegate.
+    ''' </summary>
+    Public Event ReconnectCRF1 As ReconnectCRF1Delegate
+
+End Class
