@@ -32,6 +32,7 @@ Public Class SysInfo
         Processor
         MotherBoard
         HardDrive
+        Disks = HardDrive
     End Enum
 
     Public Sub Read(GetInfo As GetInfo)

@@ -11,9 +11,9 @@ Public Class Criteria
 
         _testData = New TestCriteria
 
-        ' AppFolder is joined with no separator, so it must end with a backslash for the path to
+        ' AppFolder is joined with no separator, so it must end with a separator for the path to
         ' reach the Resources folder.
-        data = String.Format("{0}{1}", DefaultPaths.AppFolder(), "Resources\Criteria.xml")
+        data = String.Format("{0}{1}", DefaultPaths.AppFolder(), "Resources/Criteria.xml")
         FileControl.LoadDataXml(data, _testData)
     End Sub
 

@@ -350,5 +350,8 @@ Public Class EurothermConfigData
         FLOAT
         STR
         DBL
+        Float32 = IEE
+        Int16 = FLOAT
+        Float32IEE = DBL
     End Enum
 End Class

@@ -27,6 +27,16 @@ Public Class Status
     Public Enum Status_enum
         Start = 0
         Reset = 5
+        Run = 0
+        Stopped = 1
+        AwaitingSelection = 2
+        [Continue] = 3
+        Diagnostic = 4
+        Ready = 5
+        StartSampling = 6
+        [End] = 7
+        Holdback = 99
+        Startup = -2
     End Enum
 
     Public Structure Device_t
@@ -41,6 +51,7 @@ Public Class Status
         Public IsCRF1 As Boolean
         Public IsCRFT As Boolean
         Public UnitDescription As String
+        Public Const NumberOfPrograms As Integer = 10
     End Structure
 
     Private _Device As Device_t
@@ -104,8 +115,8 @@ Public Class Status
     End Property
 
     ''' <summary>
-    ''' Kept as Double and cast on read, so any number written survives. Values other than 0 and 5
-    ''' read back as undeclared Status_enum members.
+    ''' Kept as Double and cast on read, so any number written survives. Values that no unit
+    ''' state uses, such as -1, read back as undeclared Status_enum members.
     ''' </summary>
     Private _programStatus As Double
 

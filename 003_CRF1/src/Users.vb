@@ -14,6 +14,13 @@ Imports System.Xml.Serialization
         Advanced
         Administrator
         Fendelia
+        Basic = Standard
+        Service = Advanced
+        Admin = Administrator
+        SystemAdmin = Fendelia
+        Manufacture = Fendelia
+        Development = Fendelia
+        Developer_Access = Fendelia
     End Enum
 
     Private _ID As String
