@@ -217,6 +217,7 @@ Public Class FormMain
                 'location of ctrl type tab page
 
                 If Serial.Instance.PortAvailiable Then
+                    Serial.Instance.ListPort()
                     portList = Serial.Instance.ListPorts
                     splash.LabelLocatingCommPort.Visible = True
                     splash.ProgressBarCommPort.Visible = True
@@ -259,7 +260,7 @@ Public Class FormMain
                 AddHandler FrmLoadAllPrograms._loadAllProgramEvent, AddressOf LoadAllProgramsCompleted
                 AddHandler UCMonitor._showReportForm, AddressOf ShowReportPanel
                 AddHandler UCMonitor._showProfileName, AddressOf UpdateProfileName
-                AddHandler UCDiagnostics._ReconnectCRF1, AddressOf ReconnectCRF1
+                AddHandler UCDiagnostics.ReconnectCRF1, AddressOf ReconnectCRF1
 
 
                 'Added in the Controls holder
@@ -663,7 +664,7 @@ Public Class FormMain
 
     Private Function ReadRangeConfig() As Boolean
         ' The range file is read from the application's Resources folder, not the config folder.
-        Dim rangePath As String = DefaultPaths.AppFolder & "Resources\Range.xml"
+        Dim rangePath As String = DefaultPaths.AppFolder & "Resources/Range.xml"
 
         If File.Exists(rangePath) Then
             Return FileControl.LoadDataXml(rangePath, Config.Instance.RangeList)

@@ -48,7 +48,7 @@ Public Class FrmRunOptions
     ''' </summary>
     ''' <returns>C:\Log\data.GEF for example</returns>
     Public Function GetFullPath() As String
-        Return String.Format("{0}\{1}", TextBoxLogPath.Text, CreateFileName)
+        Return String.Format("{0}/{1}", TextBoxLogPath.Text, CreateFileName)
     End Function
 
     ''' <summary>

@@ -40,14 +40,14 @@ Public Class PdfWriter
             aTable.AddCell(_img)
         Else
             If (_report.Area.IsTextValid) Then
-                Dim phrase = New Paragraph(_report.Area.DisplayText, FontFactory.GetFont("Times", 12, Color.BLACK))
+                Dim phrase = New Paragraph(_report.Area.DisplayText, FontFactory.GetFont("Times", 12, BaseColor.Black))
                 aTable.AddCell(phrase)
             Else
                 aTable.AddCell(String.Empty)
             End If
         End If
 
-        Dim phrasename As Phrase = New Paragraph(ReportName, FontFactory.GetFont("Times", 18, iTextSharp.text.Font.BOLD, Color.BLACK))
+        Dim phrasename As Phrase = New Paragraph(ReportName, FontFactory.GetFont("Times", 18, iTextSharp.text.Font.BOLD, BaseColor.Black))
         aTable.AddCell(phrasename)
 
         _report.Area.Index = AreaInfo.Psn.SECOND
@@ -58,7 +58,7 @@ Public Class PdfWriter
             aTable.AddCell(_img)
         Else
             If (_report.Area.IsTextValid) Then
-                Dim phrase = New Paragraph(_report.Area.DisplayText, FontFactory.GetFont("Times", 12, Color.BLACK))
+                Dim phrase = New Paragraph(_report.Area.DisplayText, FontFactory.GetFont("Times", 12, BaseColor.Black))
                 aTable.AddCell(phrase)
             Else
                 aTable.AddCell(String.Empty)
@@ -166,7 +166,7 @@ Public Class PdfWriter
     End Sub
 
     Public Sub AddHeaderText(_text As String)
-        Dim headerText As Paragraph = New Paragraph(_text, FontFactory.GetFont("Times", 18, iTextSharp.text.Font.BOLD, Color.BLACK))
+        Dim headerText As Paragraph = New Paragraph(_text, FontFactory.GetFont("Times", 18, iTextSharp.text.Font.BOLD, BaseColor.Black))
         headerText.Alignment = Element.ALIGN_CENTER
         document.Add(headerText)
     End Sub
@@ -220,7 +220,9 @@ Public Class PdfWriter
 
         Dim nested As iTextSharp.text.Image
         ' The bitmap is encoded as BMP, which is lossless, before it is embedded.
-        nested = iTextSharp.text.Image.GetInstance(bitmap, System.Drawing.Imaging.ImageFormat.Bmp)
+        Dim bmpStream As New IO.MemoryStream()
+        bitmap.Save(bmpStream, System.Drawing.Imaging.ImageFormat.Bmp)
+        nested = iTextSharp.text.Image.GetInstance(bmpStream.ToArray())
 
         nested.ScaleToFit(document.PageSize.Width, document.PageSize.Height)
 

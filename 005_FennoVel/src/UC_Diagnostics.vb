@@ -80,4 +80,21 @@ Partial Public Class UC_Diagnostics
     ''' </summary>
     Public Event ReconnectCRF1 As ReconnectCRF1Delegate
 
+    Public Delegate Sub ReconnectCRF1Delegate()
+    Public Delegate Sub UpdateEventDelegateType(ByVal sender As Object, ByRef EventStr As String)
+    Public Delegate Sub UpdateStatusPanelDelegate()
+
+    ''' <summary>
+    ''' Shows the eight bits of value on eight labels, bit 0 on l1: onColour when set, offColour
+    ''' when clear.
+    ''' </summary>
+    Private Sub ByteToBitLabels(ByVal value As Byte, ByVal l1 As Label, ByVal l2 As Label, ByVal l3 As Label, ByVal l4 As Label,
+                                ByVal l5 As Label, ByVal l6 As Label, ByVal l7 As Label, ByVal l8 As Label,
+                                ByVal onColour As Color, ByVal offColour As Color)
+        Dim labels As Label() = {l1, l2, l3, l4, l5, l6, l7, l8}
+        For bit As Integer = 0 To 7
+            labels(bit).BackColor = If((value And (1 << bit)) <> 0, onColour, offColour)
+        Next
+    End Sub
+
 End Class
