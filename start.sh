@@ -1,9 +1,9 @@
 #!/usr/bin/env bash
 # Starts the CRF controller against the device stand-in (stubs/CrfDevice). The program runs in
 # a private mount namespace in which the machine's own serial ports (/dev/ttyS*) are hidden
-# behind /dev/null and the stand-in's port appears as /dev/ttyS0, so the program's port search
-# finds it. System event log entries go to files (MONO_EVENTLOG_TYPE). Without a DISPLAY the
-# program runs under xvfb-run. Extra arguments go to the stand-in (for example --speed 60).
+# and the stand-in's port appears as /dev/ttyS0, so the program's port search finds it (see
+# stubs/CrfDevice/with-shim.sh). System event log entries go to files (MONO_EVENTLOG_TYPE).
+# Without a DISPLAY the program runs under xvfb-run. Arguments go to the stand-in (--speed 60).
 set -euo pipefail
 root="$(cd "$(dirname "$0")" && pwd)"
 exe="$root/005_FennoVel/src/bin/Debug/net48/FennoVel.exe"
@@ -14,14 +14,10 @@ python3 "$root/stubs/CrfDevice/crf_device.py" --link "$link" "$@" >/dev/null &
 device=$!
 trap 'kill $device 2>/dev/null || true' EXIT
 while [ ! -e "$link" ]; do sleep 0.1; done
-pty="$(readlink -f "$link")"
-echo "device stand-in on $pty"
+export CRF_PORT="$(readlink -f "$link")"
+echo "device stand-in on $CRF_PORT"
 
 export MONO_EVENTLOG_TYPE="local:${XDG_CONFIG_HOME:-$HOME/.config}/CRF Controller/SystemEventLog"
-run=("$root/stubs/CrfDevice/with-shim.sh" mono "$exe")
+run=(mono "$exe")
 [ -n "${DISPLAY:-}" ] || run=(xvfb-run -a -s "-screen 0 1280x1024x24" "${run[@]}")
-
-unshare -m bash -c '
-    for port in /dev/ttyS*; do [ -e "$port" ] && mount --bind /dev/null "$port"; done
-    if [ -e /dev/ttyS0 ]; then mount --bind "$0" /dev/ttyS0; else ln -sf "$0" /dev/ttyUSB0; fi
-    exec "${@}"' "$pty" "${run[@]}"
+"$root/stubs/CrfDevice/with-shim.sh" "${run[@]}"

@@ -424,6 +424,7 @@ Public Class FormMain
             If (Serial.Instance.GetCFRTInfo(Status.Instance.Device)) <> "" Then
                 MessageBox.Show("Unable to connect to device, Please ensure that the device is connected to " + Config.Instance.Application.Comms.Port, "Comms Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 cEventLog.Write("Unable to connect to device, Please ensure that the device is connected to " + Config.Instance.Application.Comms.Port, 1, EventLogEntryType.Warning)
+                Serial.Instance.Close()
                 Exit Sub
             End If
 

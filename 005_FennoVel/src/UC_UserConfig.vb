@@ -13,12 +13,17 @@ Public Class UC_UserConfig
     Private WithEvents ButtonAdd As New Button With {.Text = "Add", .Location = New Point(560, 105), .Width = 150}
     Private WithEvents ButtonRemove As New Button With {.Text = "Remove selected", .Location = New Point(10, 320), .Width = 150}
 
+    ''' <summary>
+    ''' The level names as saved; several levels share a value under other names.
+    ''' </summary>
+    Private Shared ReadOnly LevelNames As String() = {"Standard", "Advanced", "Administrator", "Fendelia"}
+
     Public Sub New()
         Size = New Size(740, 360)
         ListViewUsers.Columns.Add("ID", 150)
         ListViewUsers.Columns.Add("Level", 150)
         ListViewUsers.Columns.Add("Created", 150)
-        ComboBoxLevel.Items.AddRange({Users.UserLevel.Standard, Users.UserLevel.Advanced, Users.UserLevel.Administrator, Users.UserLevel.Fendelia}.Cast(Of Object).ToArray())
+        ComboBoxLevel.Items.AddRange(LevelNames)
         ComboBoxLevel.SelectedIndex = 0
         Controls.Add(New Label With {.Text = "User ID", .Location = New Point(480, 13), .AutoSize = True})
         Controls.Add(New Label With {.Text = "Password", .Location = New Point(480, 43), .AutoSize = True})
@@ -30,7 +35,7 @@ Public Class UC_UserConfig
     Private Sub ShowAccounts()
         ListViewUsers.Items.Clear()
         For Each account As Users In UserAccounts.Load()
-            ListViewUsers.Items.Add(New ListViewItem({account.ID, account.Level.ToString(), account.DateCreated}))
+            ListViewUsers.Items.Add(New ListViewItem({account.ID, LevelNames(account.Level), account.DateCreated}))
         Next
     End Sub
 
@@ -48,7 +53,7 @@ Public Class UC_UserConfig
             MessageBox.Show("That user ID is already in use", "Users", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
-        accounts.Add(New Users(TextBoxID.Text.Trim(), TextBoxPassword.Text, CType(ComboBoxLevel.SelectedItem, Users.UserLevel), DateTime.Now.ToString("yyyy-MM-dd")))
+        accounts.Add(New Users(TextBoxID.Text.Trim(), TextBoxPassword.Text, CType(ComboBoxLevel.SelectedIndex, Users.UserLevel), DateTime.Now.ToString("yyyy-MM-dd")))
         UserAccounts.Save(accounts)
         TextBoxID.Clear()
         TextBoxPassword.Clear()

@@ -9,6 +9,12 @@ Public Class CrfDeviceStandIn
     Private ReadOnly _process As Process
     Public ReadOnly Property PortPath As String
 
+    Public ReadOnly Property ProcessId As Integer
+        Get
+            Return _process.Id
+        End Get
+    End Property
+
     Public Sub New(Optional ByVal speed As Double = 1)
         Dim folder As String = AppDomain.CurrentDomain.BaseDirectory
         While Not Directory.Exists(Path.Combine(folder, "stubs", "CrfDevice"))

@@ -1,0 +1,42 @@
+Imports System.Reflection
+
+''' <summary>
+''' Answers the program's dialogs as a user would, from a timer on the UI thread (each click is
+''' posted, so that the dialog it opens is answered by a later tick): each login
+''' dialog gets the next ID and password queued, each message box is answered with the button
+''' named in Answer (else its first), and its text is kept.
+''' </summary>
+Public Class DialogDriver
+    Public ReadOnly Logins As New Queue(Of String())
+    Public ReadOnly Messages As New List(Of String)
+    Public Property Answer As String = "OK"
+    Private ReadOnly _handled As New HashSet(Of Form)
+    Private WithEvents _timer As New Timer With {.Interval = 200}
+
+    Public Sub New()
+        _timer.Start()
+    End Sub
+
+    Private Sub Tick(sender As Object, e As EventArgs) Handles _timer.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If Not f.Visible OrElse _handled.Contains(f) Then Continue For
+            If TypeOf f Is Frmlogin AndAlso Logins.Count > 0 Then
+                _handled.Add(f)
+                Dim login As String() = Logins.Dequeue()
+                f.Controls.Find("TextBoxID", True)(0).Text = login(0)
+                f.Controls.Find("TextBoxPassword", True)(0).Text = login(1)
+                Dim button As Button = f.Controls.OfType(Of Button).First(Function(b) b.Text = "Login")
+                f.BeginInvoke(New Action(Sub()
+                                             button.PerformClick()
+                                             _handled.Remove(f)
+                                         End Sub))
+            ElseIf f.GetType().Name = "MessageBoxForm" Then
+                _handled.Add(f)
+                Messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                Dim buttons As Button() = CType(f.GetType().GetField("buttons", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), Button()).Where(Function(b) b IsNot Nothing).ToArray()
+                Dim button As Button = If(buttons.FirstOrDefault(Function(b) b.Text = Answer), buttons(0))
+                f.BeginInvoke(New Action(AddressOf button.PerformClick))
+            End If
+        Next
+    End Sub
+End Class
