@@ -54,8 +54,11 @@ Public Class ProgramFixture
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Driver.Answer = "Yes"
+        Dim closing As DateTime = DateTime.Now.AddSeconds(-1)
         If Form.IsHandleCreated Then Form.BeginInvoke(New Action(AddressOf Form.Close))
         _ui.Join(TimeSpan.FromMinutes(1))
+        ' Closing saved the settings.
+        Assert.True(File.GetLastWriteTime(Path.Combine(Home, "CRF Controller", "Config", "App.xml")) > closing)
         Unit.Dispose()
         Process.Start("umount", "/dev/ttyS0").WaitForExit()
     End Sub

@@ -123,5 +123,15 @@ Public Class ProgramTests
                    Assert.Equal(_p.Form.Width - 151, _p.Form.PanelMain.Controls(0).Width)
                    Assert.Equal(_p.Form.Width - 157, _p.Form.PanelMain.Width)
                End Sub)
+
+        _p.Run(Sub() _p.Form.BtnConnect.PerformClick())
+        _p.Driver.Messages.Clear()
+        _p.Run(Sub() _p.Form.Close())
+        Assert.Equal({"Please Disconnect before trying to close the application"}, _p.Driver.Messages)
+        _p.Run(Sub() _p.Form.BtnConnect.PerformClick())
+        _p.Driver.Answer = "No"
+        _p.Run(Sub() _p.Form.Close())
+        Assert.Equal("Are You Sure You Want To Quit ?", _p.Driver.Messages.Last())
+        Assert.True(_p.Form.Visible)
     End Sub
 End Class
