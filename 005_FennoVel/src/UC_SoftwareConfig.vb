@@ -8,7 +8,7 @@ Public Class UC_SoftwareConfig
     Inherits UserControl
 
     Friend WithEvents CBBaudRate As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Location = New Point(160, 20), .Width = 120}
-    Private WithEvents ButtonDefaultVariant As New Button With {.Text = "Default unit variant...", .Location = New Point(20, 60), .AutoSize = True}
+    Friend WithEvents ButtonDefaultVariant As New Button With {.Text = "Default unit variant...", .Location = New Point(20, 60), .AutoSize = True}
     Private ReadOnly LabelVariant As New Label With {.Location = New Point(200, 66), .AutoSize = True}
 
     Public Sub New()
@@ -24,7 +24,8 @@ Public Class UC_SoftwareConfig
         LabelVariant.Text = "Head " & Config.Instance.Application.Profile.DefaultVariant
     End Sub
 
-    Private Sub CBBaudRate_SelectionChangeCommitted(sender As Object, e As EventArgs) Handles CBBaudRate.SelectionChangeCommitted
+    Private Sub CBBaudRate_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CBBaudRate.SelectedIndexChanged
+        If CBBaudRate.SelectedItem Is Nothing OrElse CInt(CBBaudRate.SelectedItem) = Config.Instance.Application.Comms.Baud Then Exit Sub
         Config.Instance.Application.Comms.Baud = CInt(CBBaudRate.SelectedItem)
         ForceSave()
     End Sub

@@ -6,12 +6,12 @@ Imports CRF1
 Public Class UC_UserConfig
     Inherits UserControl
 
-    Private ReadOnly ListViewUsers As New ListView With {.View = View.Details, .FullRowSelect = True, .MultiSelect = False, .Location = New Point(10, 10), .Size = New Size(460, 300)}
-    Private ReadOnly TextBoxID As New TextBox With {.Location = New Point(560, 10), .Width = 150}
-    Private ReadOnly TextBoxPassword As New TextBox With {.Location = New Point(560, 40), .Width = 150, .UseSystemPasswordChar = True}
-    Private ReadOnly ComboBoxLevel As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Location = New Point(560, 70), .Width = 150}
-    Private WithEvents ButtonAdd As New Button With {.Text = "Add", .Location = New Point(560, 105), .Width = 150}
-    Private WithEvents ButtonRemove As New Button With {.Text = "Remove selected", .Location = New Point(10, 320), .Width = 150}
+    Friend ReadOnly ListViewUsers As New ListView With {.View = View.Details, .FullRowSelect = True, .MultiSelect = False, .Location = New Point(10, 10), .Size = New Size(460, 300)}
+    Friend ReadOnly TextBoxID As New TextBox With {.Location = New Point(560, 10), .Width = 150}
+    Friend ReadOnly TextBoxPassword As New TextBox With {.Location = New Point(560, 40), .Width = 150, .UseSystemPasswordChar = True}
+    Friend ReadOnly ComboBoxLevel As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Location = New Point(560, 70), .Width = 150}
+    Friend WithEvents ButtonAdd As New Button With {.Text = "Add", .Location = New Point(560, 105), .Width = 150}
+    Friend WithEvents ButtonRemove As New Button With {.Text = "Remove selected", .Location = New Point(10, 320), .Width = 150}
 
     ''' <summary>
     ''' The level names as saved; several levels share a value under other names.

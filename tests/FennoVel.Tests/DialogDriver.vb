@@ -10,6 +10,10 @@ Public Class DialogDriver
     Public ReadOnly Logins As New Queue(Of String())
     Public ReadOnly Messages As New List(Of String)
     Public Property Answer As String = "OK"
+    ''' <summary>
+    ''' What to do with the next dialog of a type: each is used once.
+    ''' </summary>
+    Public ReadOnly Handlers As New Dictionary(Of Type, Action(Of Form))
     Private ReadOnly _handled As New HashSet(Of Form)
     Private WithEvents _timer As New Timer With {.Interval = 200}
 
@@ -20,7 +24,11 @@ Public Class DialogDriver
     Private Sub Tick(sender As Object, e As EventArgs) Handles _timer.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If Not f.Visible OrElse _handled.Contains(f) Then Continue For
-            If TypeOf f Is Frmlogin AndAlso Logins.Count > 0 Then
+            If Handlers.ContainsKey(f.GetType()) Then
+                Dim handler As Action(Of Form) = Handlers(f.GetType())
+                Handlers.Remove(f.GetType())
+                f.BeginInvoke(New Action(Sub() handler(f)))
+            ElseIf TypeOf f Is Frmlogin AndAlso Logins.Count > 0 Then
                 _handled.Add(f)
                 Dim login As String() = Logins.Dequeue()
                 f.Controls.Find("TextBoxID", True)(0).Text = login(0)
