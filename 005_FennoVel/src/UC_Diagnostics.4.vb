@@ -216,12 +216,12 @@ Partial Public Class UC_Diagnostics
         Next
 
         ' Write the string to a file.
-        System.IO.Directory.CreateDirectory("C:\FendeliaMeter")
+        System.IO.Directory.CreateDirectory(CRF1.DefaultPaths.DefaultBasePath & "FendeliaMeter")
         Dim file As System.IO.TextWriter
         ' The name carries the date and time to the second, so each save normally makes a new
         ' file. A StreamWriter opened on a path replaces an existing file, so two saves in the
         ' same second keep only the last.
-        file = New StreamWriter("C:\FendeliaMeter\" & "Meter-[" & Now.ToString("dd-MM-yy hh-mm-ss") & "].CSV")
+        file = New StreamWriter(CRF1.DefaultPaths.DefaultBasePath & "FendeliaMeter/" & "Meter-[" & Now.ToString("dd-MM-yy hh-mm-ss") & "].CSV")
         file.Write(OutputText)
         ' Close flushes the buffered text to disk, and without it the file may be left empty.
         file.Close()
@@ -512,8 +512,35 @@ Partial Public Class UC_Diagnostics
 
     End Sub
 
-    Private Sub ButtonHeadUpdate_Click(sender As Object, e As EventArgs)
-
+    Private Sub ButtonHeadUpdate_Click(sender As Object, e As EventArgs) Handles ButtonHeadUpdate.Click
+        ' Each head of the unit whose record differs from the range file is written from it.
+        Dim RXData(256) As Byte
+        Dim updated As New List(Of String)
+        For head As Byte = 0 To 9
+            Dim range As CRF1.aRangeModel = CRF1.Config.Instance.HeadRange(head.ToString)
+            If range Is Nothing Then Continue For
+            Dim version As Byte, x2 As Single, x As Single, c As Single, minTemp As Single, maxTemp As Single, cooling As Single, heating As Single
+            Dim display As String = Comms.Serial.Instance.GetHeadFendelia(head, version, x2, x, c, minTemp, maxTemp, cooling, heating, RXData)
+            If display <> "" Then
+                MsgBox(display, MsgBoxStyle.OkOnly, "Error")
+                TextBoxLastError.Text = display
+                Exit Sub
+            End If
+            Dim wanted As Single() = {CType(CallByName(CRF1.Config.Instance.RangeList, "Head" & head, CallType.Get), CRF1.aHead).Version,
+                                      range.CRFTValues.X2Value, range.CRFTValues.XValue, range.CRFTValues.CValue, range.TemperatureRange.Min,
+                                      range.TemperatureRange.Max, range.RateRange(RateRanges.Cooling).Max, range.RateRange(RateRanges.Heating).Max}
+            If Not wanted.SequenceEqual({CSng(version), x2, x, c, minTemp, maxTemp, cooling, heating}) Then
+                display = Comms.Serial.Instance.SetHeadFendelia(head, CByte(wanted(0)), wanted(1), wanted(2), wanted(3), wanted(4), wanted(5), wanted(6), wanted(7), RXData)
+                If display <> "" Then
+                    MsgBox(display, MsgBoxStyle.OkOnly, "Error")
+                    TextBoxLastError.Text = display
+                    Exit Sub
+                End If
+                updated.Add(head.ToString)
+            End If
+        Next
+        GetHeadInfoIntoTable()
+        MsgBox(If(updated.Count = 0, "All heads match the range file", "Heads updated: " & String.Join(", ", updated)), MsgBoxStyle.Information, "Update heads")
     End Sub
 
 End Class

@@ -84,6 +84,82 @@ Partial Public Class UC_Diagnostics
     Public Delegate Sub UpdateEventDelegateType(ByVal sender As Object, ByRef EventStr As String)
     Public Delegate Sub UpdateStatusPanelDelegate()
 
+    Private Sub ButtonMiscCommand_Click(sender As Object, e As EventArgs) Handles ButtonMiscCommand.Click
+        Dim rx() As Byte = New Byte(256) {}
+        Dim result As String = Comms.Serial.Instance.MiscCommandFendelia(NumericUpDownMiscCmd.Value, rx)
+        If result <> "" Then
+            MsgBox(result, vbOKOnly, "Error")
+            TextBoxLastError.Text = result
+        Else
+            TextBoxResponseHex.Text = String.Join(" ", rx.Select(Function(b) Hex(b).PadLeft(2, "0"c))) & " "
+            TextBoxResponseDec.Text = Utilities.ByteArrayToString.Convert(rx)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Checked, the screen grows and shrinks with the main window.
+    ''' </summary>
+    Private Sub CheckBoxCanResize_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBoxCanResize.CheckedChanged
+        TabControlCtrlType.Anchor = AnchorStyles.Top Or AnchorStyles.Left Or If(CheckBoxCanResize.Checked, AnchorStyles.Right Or AnchorStyles.Bottom, AnchorStyles.None)
+        Dock = If(CheckBoxCanResize.Checked, DockStyle.Fill, DockStyle.None)
+    End Sub
+
+    Private Sub ButtonGatherInfo_Click(sender As Object, e As EventArgs) Handles ButtonGatherInfo.Click
+        Dim s As New Text.StringBuilder
+        Dim device As CRF1.Status.Device_t = CRF1.Status.Instance.Device
+        s.AppendLine("Software version: " & My.Application.Info.Version.ToString())
+        s.AppendLine("User: " & CRF1.Config.Instance.User.ID)
+        s.AppendLine("Port: " & CRF1.Config.Instance.Application.Comms.Port & " at " & CRF1.Config.Instance.Application.Comms.Baud & " baud, " & If(Comms.Serial.Instance.Port.IsOpen, "connected", "disconnected"))
+        s.AppendLine("Unit: " & device.UnitType & " serial " & device.SerialNumberPrefix & device.SerialNumber & ", firmware " & device.FirmwareVersion)
+        s.AppendLine("Head fitted: " & device.HeadFitted & " " & device.UnitDescription & ", head profile " & device.HeadProfile)
+        s.AppendLine("Clone file: " & device.CloneFilePartNo & " issue " & device.CloneFilePartIssue)
+        s.AppendLine("Unit state: " & CInt(CRF1.Status.Instance.ProgramStatus) & ", plate " & CRF1.Status.Instance.PlateTemperature & ", set " & CRF1.Status.Instance.SetTemperature)
+        SysInfo.Read(Utilities.SysInfo.GetInfo.All)
+        For Each os As Utilities.OS In SysInfo.OSList
+            s.AppendLine("Operating system: " & os.Name & " " & os.Version)
+        Next
+        For Each cpu As Utilities.Processor In SysInfo.ProcList
+            s.AppendLine("Processor " & cpu.DeviceID & ": " & cpu.Name & ", " & cpu.ClockSpeed & " MHz")
+        Next
+        For Each board As Utilities.MB In SysInfo.MBList
+            s.AppendLine("Board: " & board.Manufacturer & " " & board.Product)
+        Next
+        For Each disk As Utilities.HardDisk In SysInfo.HDList
+            s.AppendLine("Disk " & disk.ID & ": " & disk.Remain & " of " & disk.Size & " bytes free")
+        Next
+        s.AppendLine("Event log:")
+        For Each entry As Object In Lb_EventLog.Items
+            s.AppendLine("  " & entry.ToString())
+        Next
+        TextBoxSupportInformation.Text = s.ToString()
+    End Sub
+
+    Private Sub ButtonCopySupportToClip_Click(sender As Object, e As EventArgs) Handles ButtonCopySupportToClip.Click
+        Clipboard.Clear()
+        Clipboard.SetDataObject(TextBoxSupportInformation.Text)
+    End Sub
+
+    Private Sub ButtonCopyToClipHeads_Click(sender As Object, e As EventArgs) Handles ButtonCopyToClipHeads.Click
+        CopyGridToClipboard(DataGridViewHeads)
+    End Sub
+
+    Private Sub ButtonCopyToClipRanges_Click(sender As Object, e As EventArgs) Handles ButtonCopyToClipRanges.Click
+        CopyGridToClipboard(DataGridViewRangeHeads)
+    End Sub
+
+    ''' <summary>
+    ''' The table as tab-separated lines, its headers first.
+    ''' </summary>
+    Private Sub CopyGridToClipboard(ByVal grid As DataGridView)
+        Dim s As New Text.StringBuilder
+        s.AppendLine(String.Join(vbTab, grid.Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.HeaderText)))
+        For Each row As DataGridViewRow In grid.Rows
+            If Not row.IsNewRow Then s.AppendLine(String.Join(vbTab, row.Cells.Cast(Of DataGridViewCell).Select(Function(c) Convert.ToString(c.Value))))
+        Next
+        Clipboard.Clear()
+        Clipboard.SetDataObject(s.ToString())
+    End Sub
+
     ''' <summary>
     ''' Shows the eight bits of value on eight labels, bit 0 on l1: onColour when set, offColour
     ''' when clear.

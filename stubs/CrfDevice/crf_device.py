@@ -120,7 +120,7 @@ class Unit:
         self.firmware, self.compat = (2, 70), 1
         self.clone_file = 1.02
         self.head, self.head_id = 3, "Flat"
-        self.heads = [[1, 1.0, 2.0, 12.34, -90.0, 25.0, 5.0, 5.0] for _ in range(10)]
+        self.heads = [[0, 1.0, 2.0, 12.34, -90.0, 25.0, 5.0, 5.0] for _ in range(10)]
         self.stored = [factory_profile(n, 3) for n in range(1, 11)]
         self.working = self.stored[0].copy()
         self.loaded = 1

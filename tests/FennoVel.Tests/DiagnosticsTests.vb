@@ -1,0 +1,111 @@
+Imports System.IO
+Imports CRF1
+Imports Comms
+Imports Xunit
+
+''' <summary>
+''' The diagnostics screen against the device stand-in, as a sysadmin (who sees every tab).
+''' </summary>
+Public Class DiagnosticsTests
+    Implements IClassFixture(Of ProgramFixture)
+
+    Private ReadOnly _p As ProgramFixture
+
+    Public Sub New(ByVal fixture As ProgramFixture)
+        _p = fixture
+    End Sub
+
+    Private Function Diagnostics() As UC_Diagnostics
+        _p.Form.BtnDiag.PerformClick()
+        Return CType(_p.Form.PanelMain.Controls(0), UC_Diagnostics)
+    End Function
+
+    <Fact>
+    Public Sub FendeliaTabSendsEachCommandAndShowsTheReply()
+        _p.Run(Sub()
+                   Dim d As UC_Diagnostics = Diagnostics()
+                   Assert.Equal(4, d.TabControlCtrlType.TabPages.Count)
+                   d.TabControlCtrlType.SelectedTab = d.TabPageFendelia
+                   d.ButtonOpenCommPort.PerformClick()
+                   d.ButtonSendXCommand.PerformClick()
+                   Assert.StartsWith("Model:CZ Year of manufacture:2015", d.TextBoxResponseDec.Text)
+                   d.NumericUpDownState.Value = 4
+                   d.ButtonSetState.PerformClick()
+                   Assert.StartsWith("53 04", d.TextBoxResponseHex.Text)
+                   d.ButtonSetState.PerformClick()
+                   Assert.EndsWith("(Error:21)", d.TextBoxLastError.Text)
+                   d.NumericUpDownMiscCmd.Value = 0
+                   d.ButtonMiscCommand.PerformClick()
+                   Assert.StartsWith("6D 00", d.TextBoxResponseHex.Text)
+                   d.TabControlCtrlType.SelectedTab = d.TabPage1
+                   d.ButtonMeter.PerformClick()
+                   Assert.Equal(1, d.DataGridViewMeter.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+                   d.ButtonSaveAsCSV.PerformClick()
+                   d.ButtonClear.PerformClick()
+                   Assert.Equal(0, d.DataGridViewMeter.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+                   d.TabControlCtrlType.SelectedTab = d.TabPageFendelia
+                   d.ButtonCloseCommPort.PerformClick()
+               End Sub)
+        Assert.False(Serial.Instance.Port.IsOpen)
+        Dim csv As String = Directory.GetFiles(DefaultPaths.DefaultBasePath & "FendeliaMeter").Single()
+        Dim lines As String() = File.ReadAllLines(csv)
+        Assert.StartsWith("""Time""", lines(0))
+        Assert.Equal(17, lines(1).Split(","c).Length)
+    End Sub
+
+    <Fact>
+    Public Sub HeadsAreReadUpdatedFromTheRangeFileAndCopied()
+        _p.Run(Sub()
+                   Dim d As UC_Diagnostics = Diagnostics()
+                   d.TabControlCtrlType.SelectedTab = d.TabPageFendelia
+                   d.ButtonOpenCommPort.PerformClick()
+                   Dim r(256) As Byte
+                   Assert.Equal("", Serial.Instance.SetHeadFendelia(4, 1, 1, 2, 12.34F, -60, 25, 5, 5, r))
+                   d.TabControlCtrlType.SelectedTab = d.TabPageCRFT
+                   d.ButtonHeadUpdate.PerformClick()
+                   d.TabControlCtrlType.SelectedTab = d.FendeliaRanges
+                   Assert.Equal(10, d.DataGridViewHeads.Rows.Cast(Of DataGridViewRow).Count(Function(row) Not row.IsNewRow))
+                   d.ButtonCopyToClipRanges.PerformClick()
+                   Assert.Contains("Flat", Clipboard.GetText())
+                   d.ButtonCopyToClipHeads.PerformClick()
+                   Assert.Equal(11, Clipboard.GetText().Trim().Split({vbLf}, StringSplitOptions.None).Length)
+                   d.TabControlCtrlType.SelectedTab = d.TabPageFendelia
+                   d.ButtonCloseCommPort.PerformClick()
+               End Sub)
+        Assert.Contains("Heads updated: 4", _p.Driver.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub SystemSupportAndEventLogInformation()
+        _p.Run(Sub()
+                   Dim d As UC_Diagnostics = Diagnostics()
+                   d.TabControlCtrlType.SelectedTab = d.TabPageCRFT
+                   Assert.EndsWith("GB", d.TbDiskSpace.Text)
+                   Assert.Contains("Operating System", d.TbSysInfo.Text)
+                   EventLog.WriteEventLog(New EventLog("sysadmin", EventLog.EventID.ProfileSaved, "diagnostics test"))
+                   Assert.Contains(d.Lb_EventLog.Items.Cast(Of String), Function(line) line.EndsWith("diagnostics test"))
+                   d.ButtonGatherInfo.PerformClick()
+                   Assert.Contains("Processor", d.TextBoxSupportInformation.Text)
+                   Assert.Contains("diagnostics test", d.TextBoxSupportInformation.Text)
+                   d.ButtonCopySupportToClip.PerformClick()
+                   Assert.Equal(d.TextBoxSupportInformation.Text, Clipboard.GetText())
+                   d.Cb_ClearEventLog.PerformClick()
+                   Assert.Equal(0, d.Lb_EventLog.Items.Count)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub BitLabelsFollowTheMeterReply()
+        _p.Run(Sub() _p.Form.BtnConnect.PerformClick())
+        Serial.Instance.WriteDevice(2, -1000S)
+        Threading.Thread.Sleep(4000)
+        _p.Run(Sub()
+                   Dim d As UC_Diagnostics = Diagnostics()
+                   Assert.Equal(1, Status.Instance.FPSCStatus)
+                   Assert.Equal(Drawing.Color.Red, d.LabelFPSC1.BackColor)
+                   Assert.Equal(Drawing.Color.Green, d.LabelFPSC2.BackColor)
+                   Assert.Equal(Drawing.Color.Green, d.LabelErrorFlag1.BackColor)
+               End Sub)
+        _p.Run(Sub() _p.Form.BtnConnect.PerformClick())
+    End Sub
+End Class
