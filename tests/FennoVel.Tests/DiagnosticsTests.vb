@@ -75,6 +75,32 @@ Public Class DiagnosticsTests
         Assert.Contains("Heads updated: 4", _p.Driver.Messages)
     End Sub
 
+    ''' <summary>
+    ''' FormMain removes the register tab from the screen; the test puts it back to use it.
+    ''' </summary>
+    <Fact>
+    Public Sub RegistersAreReadAndTheSerialNumberWrittenThenReconnected()
+        _p.Run(Sub() _p.Form.BtnConnect.PerformClick())
+        _p.Run(Sub()
+                   Dim d As UC_Diagnostics = Diagnostics()
+                   d.TabControlCtrlType.TabPages.Insert(0, d.TabPageEurotherm)
+                   d.TabControlCtrlType.SelectedTab = d.TabPageEurotherm
+                   d.GB_Registers.Parent.Controls.Find("txtStartAdress", True)(0).Text = "4964"
+                   d.NLength.Value = 6
+                   d.BtnReadData.PerformClick()
+                   Dim values As String() = d.GB_Registers.Controls.OfType(Of TextBox).Where(Function(t) CInt(t.Tag) < 6).OrderBy(Function(t) CInt(t.Tag)).Select(Function(t) t.Text).ToArray()
+                   Assert.Equal({"0001", "0003", "000F", "001F", "002A", "0000"}, values)
+                   d.BtnSerialRd.PerformClick()
+                   Assert.Equal("042", d.NtbUnit.Text)
+                   d.NtbUnit.Text = "77"
+                   d.BtnSerialWr.PerformClick()
+                   d.TabControlCtrlType.TabPages.Remove(d.TabPageEurotherm)
+               End Sub)
+        Assert.True(Serial.Instance.Port.IsOpen)
+        _p.Run(Sub() Assert.Equal("1531077", Status.Instance.Device.SerialNumber))
+        _p.Run(Sub() _p.Form.BtnConnect.PerformClick())
+    End Sub
+
     <Fact>
     Public Sub SystemSupportAndEventLogInformation()
         _p.Run(Sub()
