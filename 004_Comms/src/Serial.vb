@@ -405,6 +405,7 @@ Public Class Serial
                 ' Remaining time is an unsigned 16-bit count of seconds, so the longest span
                 ' is 65535 s, about 18.2 hours.
                 Status.Instance.SegTimeRemaining = TimeSpan.FromSeconds(dblSecondLeftInSegment)
+                Status.Instance.ProgramTimeRemaining = TimeSpan.FromSeconds(dblSecondLeftInProfile)
                 Status.Instance.CurrentProgramID = bytCurrentProfile
                 Status.Instance.HeaterPower = bytHeaterPower
                 Status.Instance.CoolerPower = bytCoolingPower

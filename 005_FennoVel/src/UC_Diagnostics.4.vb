@@ -115,7 +115,7 @@ Partial Public Class UC_Diagnostics
         Dim SecondsLeftInSegment As Double
         Dim SecondsLeftInProfile As Double
 
-        display = Comms.Serial.Instance.MeterFendelia(SetPoint, TemperatureMeasured, CurrentSegmentType, ReadyLight, NucleateEnergise, CrystalEnergise, CirculatorFlow, SpareOutput, FPSCStatus, HeaterPower, CoolingPower, CurrentState, CurrentProfile, CurrentSegment, SecondsLeftInSegment, SecondsLeftInProfile, TXData)
+        display = Comms.Serial.Instance.MeterFendelia(SetPoint, TemperatureMeasured, CurrentSegmentType, ReadyLight, NucleateEnergise, CrystalEnergise, CirculatorFlow, SpareOutput, FPSCStatus, HeaterPower, CoolingPower, CurrentState, CurrentProfile, CurrentSegment, SecondsLeftInProfile, SecondsLeftInSegment, TXData)
 
         Select Case display
 

@@ -32,6 +32,11 @@ Public Class UC_Monitor
     Private ReadOnly LabelLog As New Label With {.Location = New Point(10, 25), .AutoSize = True}
     Private WithEvents TimerUpdate As New Timer With {.Interval = 1000}
     Private _wasRunning As Boolean
+    ''' <summary>
+    ''' Ticks to wait, once the unit has stopped, before the report is asked for: the main window
+    ''' shows the report button again only when it sees the unit stop.
+    ''' </summary>
+    Private _reportDue As Integer
 
     Public Sub New()
         Size = New Size(866, 560)
@@ -164,7 +169,7 @@ Public Class UC_Monitor
     End Sub
 
     ''' <summary>
-    ''' Ends the log (saved by Datalogging) and asks for the report screen.
+    ''' Ends the log (saved by Datalogging); the report screen is asked for once the unit stops.
     ''' </summary>
     Private Sub EndLog()
         _wasRunning = False
@@ -172,7 +177,7 @@ Public Class UC_Monitor
         If Datalogging.Instance.IsLogging() Then
             Datalogging.Instance.EndLogging()
             LabelLog.Text = "Log saved: " & Datalogging.Instance.Report.TestDateFile
-            RaiseEvent _showReportForm()
+            _reportDue = 2
         End If
         ButtonStartStop.Text = "Start"
     End Sub
@@ -211,6 +216,10 @@ Public Class UC_Monitor
         If _wasRunning AndAlso Datalogging.Instance.IsLogging() AndAlso Not IsRunning AndAlso
            Status.Instance.ProgramStatus <> Status.Status_enum.AwaitingSelection Then
             EndLog()
+        End If
+        If _reportDue > 0 AndAlso Not IsRunning Then
+            _reportDue -= 1
+            If _reportDue = 0 Then RaiseEvent _showReportForm()
         End If
     End Sub
 

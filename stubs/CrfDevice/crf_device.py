@@ -124,6 +124,9 @@ class Unit:
         self.stored = [factory_profile(n, 3) for n in range(1, 11)]
         self.working = self.stored[0].copy()
         self.loaded = 1
+        # A run uses its own copy of the working profile, so profiles can be read and edited
+        # while it goes on.
+        self.run, self.run_number = self.working.copy(), 1
         self.state = READY
         self.sp = self.plate = 20.0
         self.pid = [10.0, 0.5, 2.0]
@@ -155,7 +158,7 @@ class Unit:
         self.plate += max(-limit, min(limit, step))
 
     def advance(self, elapsed):
-        steps = self.working.plan(self.working.segments[0].target)
+        steps = self.run.plan(self.run.segments[0].target)
         total = sum(s[1] for s in steps)
         t = 0.0
         for index, secs, sp0, sp1 in steps:
@@ -166,7 +169,7 @@ class Unit:
                 return
             t += secs
         self.state, self.left_segment, self.left_profile = END, 0.0, 0.0
-        self.segment = len(self.working.segments) - 1
+        self.segment = len(self.run.segments) - 1
         if steps:
             self.sp = steps[-1][3]
 
@@ -183,8 +186,9 @@ class Unit:
             self.check_profile()
             if self.working.head != self.head:
                 raise UnitError(85)
-            self.sp, self.segment, self.run_start = self.working.segments[0].target, 0, 0.0
-            self.left_profile = sum(s[1] for s in self.working.plan(self.sp))
+            self.run, self.run_number = self.working.copy(), self.loaded
+            self.sp, self.segment, self.run_start = self.run.segments[0].target, 0, 0.0
+            self.left_profile = sum(s[1] for s in self.run.plan(self.sp))
             self.state = INITIALISING
         elif new == PAUSED:
             if not running:
@@ -216,6 +220,10 @@ class Unit:
             if s.kind in (SEG_TIME, SEG_DWELL) and s.param < 6:
                 raise UnitError(88)
 
+    def current(self):
+        """The profile number of the run going on, else of the working profile."""
+        return self.run_number if self.state in (RUNNING, INITIALISING, PAUSED) else self.loaded
+
     def busy(self):
         if self.state in (RUNNING, INITIALISING, CONTINUE, PAUSED):
             raise UnitError(12)
@@ -243,7 +251,7 @@ class Unit:
                 self.firmware[0], self.firmware[1], self.compat]
 
     def cmd_M(self, p):
-        seg = self.working.segments[self.segment] if self.segment < len(self.working.segments) else None
+        seg = self.run.segments[self.segment] if self.segment < len(self.run.segments) else None
         uio = seg.uio if seg and self.state in (RUNNING, CONTINUE, PAUSED) else 0
         lights = (0x10 if self.state == READY else 0) | (0x08 if uio & 0x06 else 0) | \
                  (0x04 if self.state in (RUNNING, INITIALISING, CONTINUE) else 0) | \
@@ -251,7 +259,7 @@ class Unit:
         heat = int(min(100, max(0, (self.sp - self.plate) * 20)))
         cool = int(min(100, max(0, (self.plate - self.sp) * 20)))
         return (b16(self.sp, 100) + b16(self.plate, 100) +
-                [0, lights, 1 if cool else 0, heat, cool, self.state, self.loaded, self.segment] +
+                [0, lights, 1 if cool else 0, heat, cool, self.state, self.current(), self.segment] +
                 list(struct.pack(">HH", min(65535, int(self.left_profile)), min(65535, int(self.left_segment)))))
 
     def cmd_copy(self, p):
@@ -262,11 +270,9 @@ class Unit:
         if direction > 2:
             raise UnitError(11)
         if direction == 0:
-            self.busy()
             self.stored[location - 1] = Profile(target.name, self.working.head,
                                                 [s.copy() for s in self.working.segments])
         elif direction == 1:
-            self.busy()
             self.working, self.loaded = target.copy(), location
         else:
             return [2, location, len(target.name)] + list(target.name.encode("latin-1"))
@@ -305,7 +311,6 @@ class Unit:
             raise UnitError(23)
         if kind not in SEG_TYPES:
             raise UnitError(11)
-        self.busy()
         param = p[3] * 256 + p[4]
         if kind == SEG_RATE:
             param = s16(p[3], p[4], 100)
@@ -335,7 +340,6 @@ class Unit:
         if len(p) == 2:
             if p[1] == 0:
                 raise UnitError(23)
-            self.busy()
             self.working, self.loaded = target.copy(), p[1]
             return [p[1]]
         length = p[3]
@@ -412,7 +416,7 @@ class Unit:
         elif 4964 <= a <= 4969:
             value = [1, self.head, self.year, self.week, self.serial, 0][a - 4964]
         elif a in (5193, 5194, 5195, 5201, 258, 4902):
-            value = {5193: self.loaded, 5194: self.segment, 5195: self.state,
+            value = {5193: self.current(), 5194: self.segment, 5195: self.state,
                      5201: self.left_profile / 60, 258: 0, 4902: self.state == READY}[a]
         elif a in (45773, 45774):
             value = struct.pack(">I", int(self.left_segment * 1000))[(a - 45773) * 2:][:2]

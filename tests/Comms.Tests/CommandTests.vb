@@ -140,7 +140,8 @@ Public Class CommandTests
         Assert.Equal(2, Meter()(10))
         Assert.Equal("", Serial.Instance.SetStateFendelia(3, _r))
         Assert.Equal(0, Meter()(10))
-        Assert.Equal("The command failed due to a fault condition (Error:12)", Serial.Instance.CopyProfileFendelia(1, 2, "Profile 2", _r))
+        Assert.Equal("", Serial.Instance.CopyProfileFendelia(1, 2, "Profile 2", _r))
+        Assert.Equal({0, 6}, Meter().Skip(10).Take(2).Select(Function(b) CInt(b)))
         Assert.Equal("", Serial.Instance.SetStateFendelia(5, _r))
         Assert.Equal(5, Meter()(10))
     End Sub

@@ -53,6 +53,7 @@ Public Class PollingAndRegisterTests
             Assert.Contains(False, locks)
             Assert.Equal(Status.Status_enum.Run, Status.Instance.ProgramStatus)
             Assert.True(Status.Instance.SegTimeRemaining > TimeSpan.Zero)
+            Assert.True(Status.Instance.ProgramTimeRemaining > Status.Instance.SegTimeRemaining)
             Serial.Instance.PauseStatusInfo = True
         Finally
             RemoveHandler Serial.Instance.NavButtonsLock, handler

@@ -52,6 +52,13 @@ Public Class ProgramFixture
         Form.Invoke(action)
     End Sub
 
+    ''' <summary>
+    ''' Clicks Connect or Disconnect when the port is not as wanted.
+    ''' </summary>
+    Public Sub Connected(ByVal wanted As Boolean)
+        If Comms.Serial.Instance.Port.IsOpen <> wanted Then Run(Sub() Form.BtnConnect.PerformClick())
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Driver.Answer = "Yes"
         Dim closing As DateTime = DateTime.Now.AddSeconds(-1)
