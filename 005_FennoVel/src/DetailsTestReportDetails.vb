@@ -1,6 +1,7 @@
 Imports Recipe
 Imports Recipe.Segments
 Friend Class DetailsTestReportDetails
+    Public _segmentIndex As Integer
     Public _segmentType As SegmentType
     ''' <summary>
     ''' Decimal.MinValue marks these temperature and rate fields as not yet set, so check for it
