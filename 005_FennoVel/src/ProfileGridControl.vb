@@ -25,7 +25,7 @@ Public Class ProfileGridControl
         {Recipe.Segments.SegmentType.BackTrack, "Back track"}, {Recipe.Segments.SegmentType.FirstSeg, "Start"},
         {Recipe.Segments.SegmentType.EndProgram, "End"}}
 
-    Private WithEvents Grid As New DataGridView
+    Friend WithEvents Grid As New DataGridView
     Private ReadOnly _tempColumn As New DataGridViewColumns.NumberColumn With {.HeaderText = "Target Temp (°C)"}
     Private ReadOnly _rateColumn As New DataGridViewColumns.NumberColumn With {.HeaderText = "Ramp Rate (°C/min)"}
     Private _selectedProfile As Short = 0

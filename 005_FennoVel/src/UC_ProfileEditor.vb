@@ -400,35 +400,35 @@ Public Class UC_ProfileEditor
             Dim tempAllPrograms As New Recipe.AllPrograms
             Dim backupFilename As String = DefaultPaths.AppFolder & "FactoryRestore.rst"
             'first try to find the file by the head profile for the month, error checking is enough for the factory restore
-            If File.Exists(DefaultPaths.AppFolder & "Factory Restore\00,01,03,07,08\FactoryRestore.rst") Then
+            If File.Exists(DefaultPaths.AppFolder & "Factory Restore/00,01,03,07,08/FactoryRestore.rst") Then
                 Select Case CRF1.Status.Instance.Device.HeadFitted
                     Case "00", "01", "03", "07", "08"
-                        backupFilename = DefaultPaths.AppFolder & "Factory Restore\00,01,03,07,08\FactoryRestore.rst"
+                        backupFilename = DefaultPaths.AppFolder & "Factory Restore/00,01,03,07,08/FactoryRestore.rst"
                     Case "02", "04", "05", "06"
-                        backupFilename = DefaultPaths.AppFolder & "Factory Restore\02,04,05,06\FactoryRestore.rst"
+                        backupFilename = DefaultPaths.AppFolder & "Factory Restore/02,04,05,06/FactoryRestore.rst"
                 End Select
             Else
                 Select Case CRF1.Status.Instance.Device.HeadFitted
                     Case "0", "00"
-                        backupFilename = DefaultPaths.AppFolder & "Factory Restore\00\FactoryRestore.rst"
+                        backupFilename = DefaultPaths.AppFolder & "Factory Restore/00/FactoryRestore.rst"
                     Case "1", "01"
-                        backupFilename = DefaultPaths.AppFolder & "Factory Restore\01\FactoryRestore.rst"
+                        backupFilename = DefaultPaths.AppFolder & "Factory Restore/01/FactoryRestore.rst"
                     Case "2", "02"
-                        backupFilename = DefaultPaths.AppFolder & "Factory Restore\02\FactoryRestore.rst"
+                        backupFilename = DefaultPaths.AppFolder & "Factory Restore/02/FactoryRestore.rst"
                     Case "3", "03"
-                        backupFilename = DefaultPaths.AppFolder & "Factory Restore\03\FactoryRestore.rst"
+                        backupFilename = DefaultPaths.AppFolder & "Factory Restore/03/FactoryRestore.rst"
                     Case "4", "04"
-                        backupFilename = DefaultPaths.AppFolder & "Factory Restore\04\FactoryRestore.rst"
+                        backupFilename = DefaultPaths.AppFolder & "Factory Restore/04/FactoryRestore.rst"
                     Case "5", "05"
-                        backupFilename = DefaultPaths.AppFolder & "Factory Restore\05\FactoryRestore.rst"
+                        backupFilename = DefaultPaths.AppFolder & "Factory Restore/05/FactoryRestore.rst"
                     Case "6", "06"
-                        backupFilename = DefaultPaths.AppFolder & "Factory Restore\06\FactoryRestore.rst"
+                        backupFilename = DefaultPaths.AppFolder & "Factory Restore/06/FactoryRestore.rst"
                     Case "7", "07"
-                        backupFilename = DefaultPaths.AppFolder & "Factory Restore\07\FactoryRestore.rst"
+                        backupFilename = DefaultPaths.AppFolder & "Factory Restore/07/FactoryRestore.rst"
                     Case "8", "08"
-                        backupFilename = DefaultPaths.AppFolder & "Factory Restore\08\FactoryRestore.rst"
+                        backupFilename = DefaultPaths.AppFolder & "Factory Restore/08/FactoryRestore.rst"
                     Case "9", "09"
-                        backupFilename = DefaultPaths.AppFolder & "Factory Restore\09\FactoryRestore.rst"
+                        backupFilename = DefaultPaths.AppFolder & "Factory Restore/09/FactoryRestore.rst"
                 End Select
             End If
             Refresh()

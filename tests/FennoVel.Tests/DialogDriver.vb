@@ -9,6 +9,10 @@ Imports System.Reflection
 Public Class DialogDriver
     Public ReadOnly Logins As New Queue(Of String())
     Public ReadOnly Messages As New List(Of String)
+    ''' <summary>
+    ''' Paths to give the file dialogs, in turn.
+    ''' </summary>
+    Public ReadOnly FilePaths As New Queue(Of String)
     Public Property Answer As String = "OK"
     ''' <summary>
     ''' What to do with the next dialog of a type: each is used once.
@@ -38,6 +42,13 @@ Public Class DialogDriver
                                              button.PerformClick()
                                              _handled.Remove(f)
                                          End Sub))
+            ElseIf f.GetType().Name = "DialogForm" AndAlso FilePaths.Count > 0 Then
+                _handled.Add(f)
+                Dim dialog As Object = f.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
+                Dim field = Function(name As String) dialog.GetType().BaseType.GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog)
+                CType(field("fileNameComboBox"), ComboBox).Text = FilePaths.Dequeue()
+                Dim button As Button = CType(field("openSaveButton"), Button)
+                f.BeginInvoke(New Action(AddressOf button.PerformClick))
             ElseIf f.GetType().Name = "MessageBoxForm" Then
                 _handled.Add(f)
                 Messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))

@@ -1,0 +1,232 @@
+Imports System.IO
+Imports System.Reflection
+Imports CRF1
+Imports Comms
+Imports Xunit
+
+''' <summary>
+''' The profile editor, connected to the device stand-in and disconnected.
+''' </summary>
+Public Class ProfileEditorTests
+    Implements IClassFixture(Of ProgramFixture)
+
+    Private ReadOnly _p As ProgramFixture
+
+    Public Sub New(ByVal fixture As ProgramFixture)
+        _p = fixture
+    End Sub
+
+    Private Function Editor() As UC_ProfileEditor
+        _p.Form.BtnProfile.PerformClick()
+        Return CType(_p.Form.PanelMain.Controls(0), UC_ProfileEditor)
+    End Function
+
+    Private Shared Function ProfileButtons(ByVal editor As UC_ProfileEditor) As ProfileButton()
+        Return editor.PanelButtons.Controls.OfType(Of ProfileButton).OrderBy(Function(b) CInt(b.Tag)).ToArray()
+    End Function
+
+    Private Shared Function UnitProfileName(ByVal number As Integer) As String
+        Dim duration, head As Integer, name As String = "", r(256) As Byte
+        Assert.Equal("", Serial.Instance.GetProfileFendelia(number, duration, head, name, r))
+        Return name
+    End Function
+
+    Private ReadOnly Property AuditLog As String
+        Get
+            Return File.ReadAllText(Path.Combine(_p.Home, "CRF Controller", "Events", EventLog.FileName))
+        End Get
+    End Property
+
+    <Fact>
+    Public Sub EachProfileShowsItsSegmentsAndARenameReachesTheUnit()
+        _p.Connected(True)
+        _p.Run(Sub()
+                   Dim e As UC_ProfileEditor = Editor()
+                   For Each button As ProfileButton In ProfileButtons(e)
+                       button.PerformClick()
+                       Dim program As Recipe.Program = Recipe.AllPrograms.Instance.Program(CInt(button.Tag))
+                       Assert.Equal(program.Segments.Count, e.ProfileGridControl1.Grid.Rows.Count)
+                       Assert.Equal(program.Segments(1).TargetSP, CDec(e.ProfileGridControl1.Grid.Rows(1).Cells(2).Value))
+                       Assert.Equal(program.Segments.Count - 1, e.ProfileGraphControl1.WaveformGraphProfile.Plots(0).HistoryCount)
+                   Next
+                   Dim fourth As ProfileButton = ProfileButtons(e)(3)
+                   fourth.PerformClick()
+                   fourth.PerformClick()
+                   Dim keyPress As MethodInfo = GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance)
+                   For Each c As Char In "Vials"
+                       keyPress.Invoke(fourth, {New KeyPressEventArgs(c)})
+                   Next
+                   fourth.PerformClick()
+               End Sub)
+        Assert.Equal("Vials", Recipe.AllPrograms.Instance.Program(3).Profile.Name)
+        Assert.Equal("Vials", UnitProfileName(4))
+        _p.Connected(False)
+    End Sub
+
+    <Fact>
+    Public Sub SegmentsAreAddedEditedThroughTheDialogsClampedAndDeletedAndTheUnitKeepsThem()
+        _p.Connected(True)
+        _p.Driver.Handlers(GetType(FrmDurationEntry)) = Sub(f)
+                                                            Dim d As FrmDurationEntry = CType(f, FrmDurationEntry)
+                                                            d.NumericUpDownMins.Value = 25
+                                                            d.ButtonAccept.PerformClick()
+                                                        End Sub
+        _p.Driver.Handlers(GetType(FrmAudioAlarmEntry)) = Sub(f) CType(f, FrmAudioAlarmEntry).ProfileButtonOn.PerformClick()
+        _p.Driver.Handlers(GetType(FrmHoldBackEntry)) = Sub(f) CType(f, FrmHoldBackEntry).ProfileButtonLow.PerformClick()
+        _p.Driver.Handlers(GetType(FrmProfileOutputEditor)) = Sub(f)
+                                                                  Dim d As FrmProfileOutputEditor = CType(f, FrmProfileOutputEditor)
+                                                                  d.ProfileButtonNucleateOn.PerformClick()
+                                                                  d.ButtonAccept.PerformClick()
+                                                              End Sub
+        _p.Run(Sub()
+                   Dim e As UC_ProfileEditor = Editor()
+                   ProfileButtons(e)(1).PerformClick()
+                   Dim grid As DataGridView = e.ProfileGridControl1.Grid
+                   grid.CurrentCell = grid.Rows(1).Cells(1)
+                   e.ButtonAddSegment.PerformClick()
+                   Assert.Equal(6, grid.Rows.Count)
+                   grid.CurrentCell = grid.Rows(2).Cells(2)
+                   grid.BeginEdit(True)
+                   grid.EditingControl.Text = "99"
+                   grid.EndEdit()
+                   Assert.Equal(25D, Recipe.AllPrograms.Instance.Program(1).Segments(2).TargetSP)
+                   Dim cellClick As MethodInfo = GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.NonPublic Or BindingFlags.Instance)
+                   For Each column As Integer In {4, 5, 6, 7}
+                       cellClick.Invoke(grid, {New DataGridViewCellEventArgs(column, 3)})
+                   Next
+                   Dim hold As Recipe.Segments = Recipe.AllPrograms.Instance.Program(1).Segments(3)
+                   Assert.Equal(TimeSpan.FromMinutes(25), hold.Duration)
+                   Assert.True(hold.Alarm)
+                   Assert.Equal(Recipe.Segments.HoldBacks.Low, hold.HoldBack)
+                   Assert.True(hold.EventOuts.GetValue(Recipe.EventOut.BitOffsets.NucLightOn))
+                   grid.CurrentCell = grid.Rows(4).Cells(1)
+                   e.ButtonDeleteSegment.PerformClick()
+                   Assert.Equal(5, grid.Rows.Count)
+               End Sub)
+        _p.Connected(False)
+        _p.Connected(True)
+        Dim again As List(Of Recipe.Segments) = Recipe.AllPrograms.Instance.Program(1).Segments
+        Assert.Equal(5, again.Count)
+        Assert.Equal(25D, again(2).TargetSP)
+        Assert.Equal(TimeSpan.FromMinutes(25), again(3).Duration)
+        Assert.True(again(3).Alarm)
+        Assert.True(again(3).EventOuts.GetValue(Recipe.EventOut.BitOffsets.NucLightOn))
+        Assert.Equal(Recipe.Segments.SegmentType.EndProgram, again(4).SegType)
+        _p.Connected(False)
+    End Sub
+
+    <Fact>
+    Public Sub StartTemperatureIsClampedAndAHeadChangeReappliesTheRanges()
+        _p.Connected(True)
+        _p.Driver.Handlers(GetType(FrmSetStartTemp)) = Sub(f)
+                                                           Dim d As FrmSetStartTemp = CType(f, FrmSetStartTemp)
+                                                           d.TextBoxChangeStartTemp.Text = "-120"
+                                                           d.TextBoxChangeStartTemp.Focus()
+                                                           d.BtnSetTemp.Focus()
+                                                           d.BtnSetTemp.PerformClick()
+                                                       End Sub
+        _p.Run(Sub()
+                   Dim e As UC_ProfileEditor = Editor()
+                   ProfileButtons(e)(4).PerformClick()
+                   e.ButtonChangeStartTemp.PerformClick()
+               End Sub)
+        Assert.Equal(-90D, Recipe.AllPrograms.Instance.Program(4).Segments(0).TargetSP)
+        Dim type, uio As Integer, param, target As Double, r(256) As Byte
+        Assert.Equal("", Serial.Instance.CopyProfileFendelia(1, 5, "", r))
+        Assert.Equal("", Serial.Instance.GetSegmentFendelia(0, type, param, target, uio, r))
+        Assert.Equal(-90.0, target)
+
+        Config.Instance.RangeList.RangeModel(7).TemperatureRange.Max = 10
+        _p.Driver.Messages.Clear()
+        _p.Run(Sub()
+                   Dim e As UC_ProfileEditor = Editor()
+                   ProfileButtons(e)(4).PerformClick()
+                   e.ComboBoxHead.SelectedIndex = e.ComboBoxHead.Items.Cast(Of DictionaryEntry).ToList().FindIndex(Function(d) CInt(d.Value) = 7)
+                   Dim committed As MethodInfo = GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", BindingFlags.NonPublic Or BindingFlags.Instance)
+                   committed.Invoke(e.ComboBoxHead, {EventArgs.Empty})
+               End Sub)
+        Assert.Contains(_p.Driver.Messages, Function(m) m.StartsWith("Changing the head type"))
+        Assert.Contains(_p.Driver.Messages, Function(m) m.StartsWith("The head selected for this profile is not the same as fitted"))
+        Assert.Equal(7, Recipe.AllPrograms.Instance.Program(4).Profile.HeadNumber)
+        Assert.Equal(10D, Recipe.AllPrograms.Instance.Program(4).Segments(1).TargetSP)
+        Config.Instance.RangeList.RangeModel(7).TemperatureRange.Max = 25
+        _p.Connected(False)
+    End Sub
+
+    <Fact>
+    Public Sub ProfilesAreSavedLoadedBackedUpRestoredFactoryRestoredAndCleared()
+        _p.Connected(True)
+        Dim pro As String = Path.Combine(_p.Home, "sixth.pro")
+        Dim bck As String = Path.Combine(_p.Home, "all.bck")
+        _p.Driver.Answer = "Yes"
+        _p.Driver.FilePaths.Enqueue(pro)
+        _p.Run(Sub()
+                   Dim e As UC_ProfileEditor = Editor()
+                   ProfileButtons(e)(5).PerformClick()
+                   e.ButtonSaveProfile.PerformClick()
+               End Sub)
+        Assert.True(File.Exists(pro))
+        _p.Driver.FilePaths.Enqueue(pro)
+        _p.Run(Sub()
+                   Dim e As UC_ProfileEditor = Editor()
+                   ProfileButtons(e)(6).PerformClick()
+                   e.ButtonLoadProfile.PerformClick()
+               End Sub)
+        Assert.Equal("Profile 6", UnitProfileName(7))
+        Assert.Equal(14D, Recipe.AllPrograms.Instance.Program(6).Segments(1).TargetSP)
+
+        _p.Driver.FilePaths.Enqueue(bck)
+        _p.Run(Sub() Editor().ButtonBackup.PerformClick())
+        Dim backup As New Recipe.AllPrograms
+        Assert.True(Recipe.AllPrograms.LoadData(bck, backup))
+        backup.Program(0).Profile.Name = "From backup"
+        backup.Program(1).Profile.Name = "Not chosen"
+        Recipe.AllPrograms.SaveData(bck, backup)
+        _p.Driver.FilePaths.Enqueue(bck)
+        _p.Driver.Handlers(GetType(FrmRestoreSelection)) = Sub(f)
+                                                               For Each box As CheckBox In f.Controls.OfType(Of CheckBox).Skip(1)
+                                                                   box.Checked = False
+                                                               Next
+                                                               f.Controls.OfType(Of Button).First(Function(b) b.Text = "Restore").PerformClick()
+                                                           End Sub
+        _p.Run(Sub() Editor().ButtonRestore.PerformClick())
+        Assert.Equal("From backup", UnitProfileName(1))
+        Assert.NotEqual("Not chosen", UnitProfileName(2))
+
+        _p.Run(Sub() Editor().ButtonFactorRestore.PerformClick())
+        Assert.Equal("Profile 1", UnitProfileName(1))
+        Assert.Equal("Profile 7", UnitProfileName(7))
+
+        _p.Run(Sub()
+                   Dim e As UC_ProfileEditor = Editor()
+                   ProfileButtons(e)(2).PerformClick()
+                   e.ButtonClearProfile.PerformClick()
+               End Sub)
+        Assert.Equal(2, Recipe.AllPrograms.Instance.Program(2).Segments.Count)
+        Assert.Equal("Profile3", UnitProfileName(3))
+        For Each entry As String In {"ProfileSaved", "ProfileLoaded", "BackupProfiles", "RestoreProfiles", "FactoryRestore", "Clear Profile"}
+            Assert.Contains(entry, AuditLog)
+        Next
+        _p.Driver.Answer = "OK"
+        _p.Connected(False)
+    End Sub
+
+    <Fact>
+    Public Sub DisconnectedEditingWorksInMemoryAfterTheProgramsAreReset()
+        _p.Connected(True)
+        _p.Connected(False)
+        Assert.All(Recipe.AllPrograms.Instance.Program, Sub(program)
+                                                            Assert.Equal(2, program.Segments.Count)
+                                                            Assert.Equal(Recipe.Segments.SegmentType.FirstSeg, program.Segments(0).SegType)
+                                                            Assert.Equal(Recipe.Segments.SegmentType.EndProgram, program.Segments(1).SegType)
+                                                        End Sub)
+        _p.Run(Sub()
+                   Dim e As UC_ProfileEditor = Editor()
+                   ProfileButtons(e)(0).PerformClick()
+                   e.ProfileGridControl1.Grid.CurrentCell = e.ProfileGridControl1.Grid.Rows(0).Cells(1)
+                   e.ButtonAddSegment.PerformClick()
+               End Sub)
+        Assert.Equal(3, Recipe.AllPrograms.Instance.Program(0).Segments.Count)
+        Assert.Equal(Recipe.Segments.SegmentType.Temperature, Recipe.AllPrograms.Instance.Program(0).Segments(1).SegType)
+    End Sub
+End Class
