@@ -6,25 +6,31 @@ Imports Xunit
 ''' <summary>
 ''' The diagnostics screen against the device stand-in, as a sysadmin (who sees every tab).
 ''' </summary>
+<Collection("Program")>
 Public Class DiagnosticsTests
-    Implements IClassFixture(Of ProgramFixture)
-
     Private ReadOnly _p As ProgramFixture
 
     Public Sub New(ByVal fixture As ProgramFixture)
         _p = fixture
     End Sub
 
+    ''' <summary>
+    ''' The screen as a sysadmin sees it after logging in first; a lower level's login removes
+    ''' tabs for good, so they are put back.
+    ''' </summary>
     Private Function Diagnostics() As UC_Diagnostics
         _p.Form.BtnDiag.PerformClick()
-        Return CType(_p.Form.PanelMain.Controls(0), UC_Diagnostics)
+        Dim d As UC_Diagnostics = CType(_p.Form.PanelMain.Controls(0), UC_Diagnostics)
+        For Each page As TabPage In {d.TabPageFendelia, d.TabPage1, d.FendeliaRanges}
+            If Not d.TabControlCtrlType.TabPages.Contains(page) Then d.TabControlCtrlType.TabPages.Add(page)
+        Next
+        Return d
     End Function
 
     <Fact>
     Public Sub FendeliaTabSendsEachCommandAndShowsTheReply()
         _p.Run(Sub()
                    Dim d As UC_Diagnostics = Diagnostics()
-                   Assert.Equal(4, d.TabControlCtrlType.TabPages.Count)
                    d.TabControlCtrlType.SelectedTab = d.TabPageFendelia
                    d.ButtonOpenCommPort.PerformClick()
                    d.ButtonSendXCommand.PerformClick()
@@ -80,7 +86,7 @@ Public Class DiagnosticsTests
     ''' </summary>
     <Fact>
     Public Sub RegistersAreReadAndTheSerialNumberWrittenThenReconnected()
-        _p.Run(Sub() _p.Form.BtnConnect.PerformClick())
+        _p.Connected(True)
         _p.Run(Sub()
                    Dim d As UC_Diagnostics = Diagnostics()
                    d.TabControlCtrlType.TabPages.Insert(0, d.TabPageEurotherm)
@@ -98,7 +104,7 @@ Public Class DiagnosticsTests
                End Sub)
         Assert.True(Serial.Instance.Port.IsOpen)
         _p.Run(Sub() Assert.Equal("1531077", Status.Instance.Device.SerialNumber))
-        _p.Run(Sub() _p.Form.BtnConnect.PerformClick())
+        _p.Connected(False)
     End Sub
 
     <Fact>
@@ -122,8 +128,10 @@ Public Class DiagnosticsTests
 
     <Fact>
     Public Sub BitLabelsFollowTheMeterReply()
-        _p.Run(Sub() _p.Form.BtnConnect.PerformClick())
-        Serial.Instance.WriteDevice(2, -1000S)
+        _p.Connected(True)
+        Dim r(256) As Byte
+        Serial.Instance.SetStateFendelia(5, r)
+        Serial.Instance.WriteDevice(2, -8000S)
         Threading.Thread.Sleep(4000)
         _p.Run(Sub()
                    Dim d As UC_Diagnostics = Diagnostics()
@@ -132,6 +140,6 @@ Public Class DiagnosticsTests
                    Assert.Equal(Drawing.Color.Green, d.LabelFPSC2.BackColor)
                    Assert.Equal(Drawing.Color.Green, d.LabelErrorFlag1.BackColor)
                End Sub)
-        _p.Run(Sub() _p.Form.BtnConnect.PerformClick())
+        _p.Connected(False)
     End Sub
 End Class

@@ -6,9 +6,8 @@ Imports Xunit
 ''' <summary>
 ''' Running a profile from the monitor screen and logging it; the stand-in runs 60 times faster.
 ''' </summary>
+<Collection("Program")>
 Public Class MonitorTests
-    Implements IClassFixture(Of ProgramFixture)
-
     Private ReadOnly _p As ProgramFixture
     Private ReadOnly _logs As String
 
@@ -48,7 +47,7 @@ Public Class MonitorTests
                    Dim m As UC_Monitor = Monitor()
                    m.ComboBoxProfile.SelectedIndex = 2
                    Assert.Equal(Recipe.AllPrograms.Instance.Program(2).Profile.Name, _p.Form.LblProfile.Text)
-                   Assert.Equal(4, m.ProfileGraphControl1.WaveformGraphProfile.Plots(0).HistoryCount)
+                   Assert.Equal(Recipe.AllPrograms.Instance.Program(2).Segments.Count - 1, m.ProfileGraphControl1.WaveformGraphProfile.Plots(0).HistoryCount)
                End Sub)
         _p.Connected(False)
     End Sub
@@ -69,7 +68,7 @@ Public Class MonitorTests
         Dim log As String = Directory.GetFiles(_logs, "*.GEF").Single()
         Dim report As New TestReport
         Assert.True(Utilities.FileControl.LoadDataCryptGz(log, report))
-        Assert.Equal("Profile 4", report.ProfileRun)
+        Assert.Equal(Recipe.AllPrograms.Instance.Program(3).Profile.Name, report.ProfileRun)
         Assert.Equal("sysadmin", report.TestedBy)
         Assert.Equal("42", report.UnitSerial)
         Assert.True(report.RecordedData.Count >= 3)
@@ -102,7 +101,7 @@ Public Class MonitorTests
         _p.Run(Sub() _p.Form.BtnConnect.PerformClick())
         Assert.Contains("Stop the current program?", _p.Driver.Messages)
         Assert.True(Datalogging.Instance.IsLogging())
-        Assert.Equal("Profile 4", Datalogging.Instance.Report.ProfileRun)
+        Assert.Equal(Recipe.AllPrograms.Instance.Program(3).Profile.Name, Datalogging.Instance.Report.ProfileRun)
         _p.Driver.Answer = "OK"
         _p.Run(Sub() Monitor().ButtonStartStop.PerformClick())
         Assert.False(Datalogging.Instance.IsLogging())

@@ -7,9 +7,8 @@ Imports Xunit
 ''' <summary>
 ''' The profile editor, connected to the device stand-in and disconnected.
 ''' </summary>
+<Collection("Program")>
 Public Class ProfileEditorTests
-    Implements IClassFixture(Of ProgramFixture)
-
     Private ReadOnly _p As ProgramFixture
 
     Public Sub New(ByVal fixture As ProgramFixture)

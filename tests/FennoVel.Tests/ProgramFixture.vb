@@ -33,6 +33,7 @@ Public Class ProgramFixture
         _ui.SetApartmentState(ApartmentState.STA)
         _ui.Start()
         Assert.True(ready.Wait(TimeSpan.FromMinutes(2)), "the program started")
+        Assert.True(File.Exists(CRF1.DefaultPaths.AppFolder & "Resources/Range.xml"), "the range file was written")
     End Sub
 
     ''' <summary>
@@ -69,4 +70,12 @@ Public Class ProgramFixture
         Unit.Dispose()
         Process.Start("umount", "/dev/ttyS0").WaitForExit()
     End Sub
+End Class
+
+''' <summary>
+''' One program for all the tests that drive it, as there is one main window per process.
+''' </summary>
+<CollectionDefinition("Program")>
+Public Class ProgramCollection
+    Implements ICollectionFixture(Of ProgramFixture)
 End Class

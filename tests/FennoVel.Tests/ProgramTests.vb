@@ -6,9 +6,8 @@ Imports Xunit
 ''' <summary>
 ''' The jobs of the main window, driven as a user drives them.
 ''' </summary>
+<Collection("Program")>
 Public Class ProgramTests
-    Implements IClassFixture(Of ProgramFixture)
-
     Private ReadOnly _p As ProgramFixture
 
     Public Sub New(ByVal fixture As ProgramFixture)
@@ -32,10 +31,10 @@ Public Class ProgramTests
     Public Sub StartWritesTheSettingsFindsTheUnitAndLogsIn()
         Assert.True(File.Exists(ConfigFile("App.xml")))
         Assert.True(File.Exists(ConfigFile("Address.xml")))
-        Assert.True(File.Exists(DefaultPaths.AppFolder & "Resources/Range.xml"))
         Assert.Equal("/dev/ttyS0", Config.Instance.Application.Comms.Port)
         Assert.Equal(3, Config.Instance.EurothermList.ConfigList.Count)
         Assert.Equal(10, Config.Instance.RangeList.RangeModel.Count)
+        _p.Connected(False)
         _p.Run(Sub()
                    Assert.True(_p.Form.BtnConnect.Enabled)
                    Assert.Equal("Disconnected", _p.Form.LblCommStatus.Text)
@@ -58,6 +57,12 @@ Public Class ProgramTests
                    Assert.True(_p.Form.BtnReportDesign.Visible)
                    Assert.False(_p.Form.BtnUserConfig.Visible)
                End Sub)
+        LogInAs("admin", "admin")
+        _p.Run(Sub()
+                   _p.Form.BtnDiag.PerformClick()
+                   Assert.Equal(1, CType(_p.Form.PanelMain.Controls(0), UC_Diagnostics).TabControlCtrlType.TabPages.Count)
+                   _p.Form.BtnMonitor.PerformClick()
+               End Sub)
         LogInAs("sysadmin", "sysadmin")
         _p.Run(Sub()
                    Assert.Equal("sysadmin", _p.Form.LblUser.Text)
@@ -72,6 +77,7 @@ Public Class ProgramTests
 
     <Fact>
     Public Sub ConnectLoadsTheProgramsAndDisconnectClearsThePanel()
+        _p.Connected(False)
         _p.Run(Sub() _p.Form.BtnConnect.PerformClick())
         _p.Run(Sub()
                    Assert.Equal("Connected", _p.Form.LblCommStatus.Text)
@@ -95,6 +101,7 @@ Public Class ProgramTests
 
     <Fact>
     Public Sub ConnectingToASilentUnitShowsTheErrorAndClosesThePort()
+        _p.Connected(False)
         Using Process.Start("kill", "-STOP " & _p.Unit.ProcessId)
         End Using
         Try
@@ -124,14 +131,15 @@ Public Class ProgramTests
                    Assert.Equal(_p.Form.Width - 157, _p.Form.PanelMain.Width)
                End Sub)
 
-        _p.Run(Sub() _p.Form.BtnConnect.PerformClick())
+        _p.Connected(True)
         _p.Driver.Messages.Clear()
         _p.Run(Sub() _p.Form.Close())
         Assert.Equal({"Please Disconnect before trying to close the application"}, _p.Driver.Messages)
-        _p.Run(Sub() _p.Form.BtnConnect.PerformClick())
+        _p.Connected(False)
         _p.Driver.Answer = "No"
         _p.Run(Sub() _p.Form.Close())
         Assert.Equal("Are You Sure You Want To Quit ?", _p.Driver.Messages.Last())
         Assert.True(_p.Form.Visible)
+        _p.Driver.Answer = "OK"
     End Sub
 End Class

@@ -8,9 +8,11 @@ Imports Xunit
 ''' <summary>
 ''' The programs as the unit holds them, and the run log as it is saved.
 ''' </summary>
+<Collection("Program")>
 Public Class RecipeTests
     <Fact>
     Public Sub EverySegmentTypeIsWrittenAndReadBackThroughTheUnit()
+        Dim port As String = Config.Instance.Application.Comms.Port
         Using unit As New CrfDeviceStandIn()
             Config.Instance.Application.Comms.Port = unit.PortPath
             Assert.True(Serial.Instance.OpenFendelia())
@@ -59,6 +61,7 @@ Public Class RecipeTests
                 Assert.Equal("Bad length in H", msg)
             Finally
                 Serial.Instance.CloseFendelia()
+                Config.Instance.Application.Comms.Port = port
             End Try
         End Using
     End Sub

@@ -5,9 +5,8 @@ Imports Xunit
 ''' <summary>
 ''' The report of a run and the report designer, with a run made up of samples.
 ''' </summary>
+<Collection("Program")>
 Public Class ReportTests
-    Implements IClassFixture(Of ProgramFixture)
-
     Private ReadOnly _p As ProgramFixture
 
     Public Sub New(ByVal fixture As ProgramFixture)

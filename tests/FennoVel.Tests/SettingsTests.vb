@@ -6,9 +6,8 @@ Imports Xunit
 ''' <summary>
 ''' The software and user settings screens.
 ''' </summary>
+<Collection("Program")>
 Public Class SettingsTests
-    Implements IClassFixture(Of ProgramFixture)
-
     Private ReadOnly _p As ProgramFixture
 
     Public Sub New(ByVal fixture As ProgramFixture)
@@ -24,9 +23,10 @@ Public Class SettingsTests
     Public Sub BaudRateIsSavedAndUsedByTheNextConnect()
         _p.Run(Sub() Screen(Of UC_SoftwareConfig)(_p.Form.BtnAppConfig).CBBaudRate.SelectedItem = 19200)
         Assert.Contains("<Baud>19200</Baud>", File.ReadAllText(Path.Combine(_p.Home, "CRF Controller", "Config", "App.xml")))
-        _p.Run(Sub() _p.Form.BtnConnect.PerformClick())
+        _p.Connected(False)
+        _p.Connected(True)
         Assert.Equal(19200, Serial.Instance.Port.BaudRate)
-        _p.Run(Sub() _p.Form.BtnConnect.PerformClick())
+        _p.Connected(False)
         _p.Run(Sub() Screen(Of UC_SoftwareConfig)(_p.Form.BtnAppConfig).CBBaudRate.SelectedItem = 9600)
     End Sub
 
