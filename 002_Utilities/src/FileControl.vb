@@ -21,63 +21,58 @@ Public Class FileControl
     ''' missing or cannot be read as that type.
     ''' </summary>
     Public Shared Function LoadDataXml(Of T)(ByVal path As String, ByRef target As T) As Boolean
-        Try
-            Using fs As New FileStream(path, FileMode.Open, FileAccess.Read)
-                target = CType(New XmlSerializer(GetType(T)).Deserialize(fs), T)
-            End Using
-            Return True
-        Catch ex As Exception
-            cEventLog.Write("LoadDataXml " & path & ": " & ex.Message, 1, EventLogEntryType.Warning)
-            Return False
-        End Try
+        Return Load(path, target, False, "LoadDataXml ")
     End Function
 
     Public Shared Function SaveDataXml(ByVal path As String, ByVal obj As Object) As Boolean
-        Try
-            CheckFolderExists(path)
-            Using fs As New FileStream(path, FileMode.Create, FileAccess.Write)
-                Dim serializer As New XmlSerializer(obj.GetType())
-                serializer.Serialize(fs, obj)
-            End Using
-            Return True
-        Catch ex As Exception
-            cEventLog.Write("SaveDataXml " & path & ": " & ex.Message, 1, EventLogEntryType.Warning)
-            Return False
-        End Try
+        Return Save(path, obj, False, "SaveDataXml ")
     End Function
 
     ''' <summary>
     ''' Writes obj as XML, gzipped, then AES encrypted.
     ''' </summary>
     Public Shared Function SaveDataCryptGz(ByVal path As String, ByVal obj As Object) As Boolean
-        Try
-            CheckFolderExists(path)
-            Using aes As Aes = CreateAes(), fs As New FileStream(path, FileMode.Create, FileAccess.Write),
-                  cs As New CryptoStream(fs, aes.CreateEncryptor(), CryptoStreamMode.Write),
-                  gz As New GZipStream(cs, CompressionMode.Compress)
-                Dim serializer As New XmlSerializer(obj.GetType())
-                serializer.Serialize(gz, obj)
-            End Using
-            Return True
-        Catch ex As Exception
-            cEventLog.Write("SaveDataCryptGz " & path & ": " & ex.Message, 1, EventLogEntryType.Warning)
-            Return False
-        End Try
+        Return Save(path, obj, True, "SaveDataCryptGz ")
     End Function
 
     ''' <summary>
     ''' Reads a file written by SaveDataCryptGz into target. False when it cannot be read.
     ''' </summary>
     Public Shared Function LoadDataCryptGz(Of T)(ByVal path As String, ByRef target As T) As Boolean
+        Return Load(path, target, True, "LoadDataCryptGz ")
+    End Function
+
+    ''' <summary>
+    ''' Reads target from the file as XML, decrypted and unzipped first when crypt is set. A
+    ''' failure is logged under the caller's name and leaves target as it was.
+    ''' </summary>
+    Private Shared Function Load(Of T)(ByVal path As String, ByRef target As T, ByVal crypt As Boolean, ByVal caller As String) As Boolean
         Try
-            Using aes As Aes = CreateAes(), fs As New FileStream(path, FileMode.Open, FileAccess.Read),
-                  cs As New CryptoStream(fs, aes.CreateDecryptor(), CryptoStreamMode.Read),
-                  gz As New GZipStream(cs, CompressionMode.Decompress)
-                target = CType(New XmlSerializer(GetType(T)).Deserialize(gz), T)
+            Using aes As Aes = If(crypt, CreateAes(), Nothing), fs As New FileStream(path, FileMode.Open, FileAccess.Read),
+                  body As Stream = If(crypt, New GZipStream(New CryptoStream(fs, aes.CreateDecryptor(), CryptoStreamMode.Read), CompressionMode.Decompress), fs)
+                target = CType(New XmlSerializer(GetType(T)).Deserialize(body), T)
             End Using
             Return True
         Catch ex As Exception
-            cEventLog.Write("LoadDataCryptGz " & path & ": " & ex.Message, 1, EventLogEntryType.Warning)
+            cEventLog.Write(caller & path & ": " & ex.Message, 1, EventLogEntryType.Warning)
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Writes obj to the file as XML, zipped and encrypted when crypt is set, creating its folder.
+    ''' </summary>
+    Private Shared Function Save(ByVal path As String, ByVal obj As Object, ByVal crypt As Boolean, ByVal caller As String) As Boolean
+        Try
+            CheckFolderExists(path)
+            Using aes As Aes = If(crypt, CreateAes(), Nothing), fs As New FileStream(path, FileMode.Create, FileAccess.Write),
+                  body As Stream = If(crypt, New GZipStream(New CryptoStream(fs, aes.CreateEncryptor(), CryptoStreamMode.Write), CompressionMode.Compress), fs)
+                Dim serializer As New XmlSerializer(obj.GetType())
+                serializer.Serialize(body, obj)
+            End Using
+            Return True
+        Catch ex As Exception
+            cEventLog.Write(caller & path & ": " & ex.Message, 1, EventLogEntryType.Warning)
             Return False
         End Try
     End Function

@@ -150,7 +150,7 @@ class Unit:
         if self.state == INITIALISING:
             if abs(self.plate - self.sp) < 0.5:
                 self.state, self.run_start, self.paused_total = RUNNING, self.now(), 0.0
-        if self.state in (RUNNING, CONTINUE):
+        if self.state == RUNNING:
             self.advance(self.now() - self.run_start - self.paused_total)
         # The plate follows the set point with a 5 s lag, at most 10 degrees a minute.
         step = (self.sp - self.plate) * min(1.0, dt / 5.0)
@@ -175,7 +175,7 @@ class Unit:
 
     # -- states ---------------------------------------------------------------------------
     def set_state(self, new):
-        running = self.state in (RUNNING, INITIALISING, CONTINUE)
+        running = self.state in (RUNNING, INITIALISING)
         if new > 6:
             raise UnitError(11)
         if new == self.state:
@@ -225,7 +225,7 @@ class Unit:
         return self.run_number if self.state in (RUNNING, INITIALISING, PAUSED) else self.loaded
 
     def busy(self):
-        if self.state in (RUNNING, INITIALISING, CONTINUE, PAUSED):
+        if self.state in (RUNNING, INITIALISING, PAUSED):
             raise UnitError(12)
 
     def slot(self, number):
@@ -252,9 +252,9 @@ class Unit:
 
     def cmd_M(self, p):
         seg = self.run.segments[self.segment] if self.segment < len(self.run.segments) else None
-        uio = seg.uio if seg and self.state in (RUNNING, CONTINUE, PAUSED) else 0
+        uio = seg.uio if seg and self.state in (RUNNING, PAUSED) else 0
         lights = (0x10 if self.state == READY else 0) | (0x08 if uio & 0x06 else 0) | \
-                 (0x04 if self.state in (RUNNING, INITIALISING, CONTINUE) else 0) | \
+                 (0x04 if self.state in (RUNNING, INITIALISING) else 0) | \
                  (0x02 if self.sp > self.plate + 0.5 else 0)
         heat = int(min(100, max(0, (self.sp - self.plate) * 20)))
         cool = int(min(100, max(0, (self.plate - self.sp) * 20)))
@@ -434,7 +434,7 @@ class Unit:
 
     def write_register(self, a, value):
         signed = value - 65536 if value > 32767 else value
-        if a == 2 and self.state not in (RUNNING, INITIALISING, CONTINUE):
+        if a == 2 and self.state not in (RUNNING, INITIALISING):
             self.sp = signed / 100.0
         elif a == 10259:
             self.working.segments[0].target = signed / 100.0

@@ -4,9 +4,7 @@
 // XAxesChanged and XAxisRangeChanged, and draws its plots as lines in OnPaint.
 using System;
 using System.Collections.Generic;
-using System.ComponentModel;
 using System.Drawing;
-using System.Linq;
 
 namespace NationalInstruments.UI
 {
