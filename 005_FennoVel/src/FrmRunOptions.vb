@@ -140,4 +140,14 @@ Public Class FrmRunOptions
     Private Sub ProfileButtonAccept_Click(sender As Object, e As EventArgs) Handles ProfileButtonAccept.Click
         DialogResult = Windows.Forms.DialogResult.OK
     End Sub
+
+    ''' <summary>
+    ''' Lets the user pick the log folder; Cancel leaves the path as it was.
+    ''' </summary>
+    Private Sub ButtonLogPath_Click(sender As Object, e As EventArgs) Handles ButtonLogPath.Click
+        Dim fb As New FolderBrowserDialog With {.SelectedPath = TextBoxLogPath.Text}
+        If fb.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            TextBoxLogPath.Text = fb.SelectedPath
+        End If
+    End Sub
 End Class

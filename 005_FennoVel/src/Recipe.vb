@@ -163,10 +163,12 @@ Namespace Recipe
         End Function
 
         ''' <summary>
-        ''' Writes this name and head to the unit's program idx (0 to 9).
+        ''' Writes this name and head to the unit's program idx (0 to 9); nothing is sent while the
+        ''' port is closed.
         ''' </summary>
         Public Function UpdateFendelia(ByVal idx As Short, ByRef msg As String) As Boolean
             Dim response(256) As Byte
+            If Not Serial.Instance.Port.IsOpen Then Return False
             msg = Serial.Instance.SetProfileFendelia(idx + 1, _headNumber, _name, False, response)
             Return msg <> ""
         End Function
@@ -341,13 +343,16 @@ Namespace Recipe
         End Function
 
         ''' <summary>
-        ''' Writes this segment as segment segIdx of the selected program: the unit's copy of that
-        ''' program is loaded into its working program and the segment set there; the caller then
-        ''' checks and copies the working program back.
+        ''' Writes this segment as segment segIdx of the program it belongs to (of the selected
+        ''' program when it belongs to none): the unit's copy of that program is loaded into its
+        ''' working program and the segment set there; the caller then checks and copies the working
+        ''' program back. Nothing is sent while the port is closed.
         ''' </summary>
         Public Function WriteFendelia(ByVal segIdx As Integer, ByRef msg As String) As Boolean
             Dim response(256) As Byte
-            Dim progNo As Integer = Program.SelectedID + 1
+            If Not Serial.Instance.Port.IsOpen Then Return False
+            Dim progNo As Integer = Array.FindIndex(AllPrograms.Instance.Program, Function(p) p.Segments.Contains(Me)) + 1
+            If progNo = 0 Then progNo = Program.SelectedID + 1
             msg = Serial.Instance.CopyProfileFendelia(1, progNo, "Profile " & progNo.ToString(), response)
             If msg <> "" Then Return True
             Dim type As Integer, param As Double

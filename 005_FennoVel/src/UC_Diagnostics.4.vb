@@ -206,7 +206,7 @@ Partial Public Class UC_Diagnostics
                 If dgvc.Value IsNot Nothing Then
                     OutputText &= """" & dgvc.Value.ToString & ""","
                 Else
-                    OutputText &= ""","
+                    OutputText &= """"","
                 End If
 
             Next

@@ -978,11 +978,11 @@ Public Class UC_ProfileEditor
     ''' <remarks></remarks>
     Private Sub SetComboBoxHeadToUnitVarient(ByVal HeadNumber As Integer)
         For index As Integer = 0 To ComboBoxHead.Items.Count - 1
-            ' The first matching item wins. The matched combo index, not HeadNumber, is passed to
-            ' SetHeadProfile. When nothing matches, the selection and ranges stay unchanged.
+            ' The first matching item wins, and its head number is passed to SetHeadProfile. When
+            ' nothing matches, the selection and ranges stay unchanged.
             If ComboBoxHead.Items(index).Value = HeadNumber Then
                 ComboBoxHead.SelectedIndex = index
-                CRF1.Status.Instance.SetHeadProfile(index)
+                CRF1.Status.Instance.SetHeadProfile(HeadNumber)
                 ProfileGridControl1.ApplyRanges()
                 Exit Sub
             End If

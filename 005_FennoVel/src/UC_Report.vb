@@ -80,7 +80,7 @@ Public Class UC_Report
             Dim dwell As Decimal = DwellExpected(report, d)
             DataGridViewAnalysis.Rows.Add(d._segmentIndex, d._segmentType.ToString(),
                 If(d._segmentType = Recipe.Segments.SegmentType.Temperature, d._rateExpected.ToString("0.00"), ""),
-                If(d._segmentType = Recipe.Segments.SegmentType.Temperature, d._measureRampRate.ToString("0.00"), ""),
+                If(d._segmentType = Recipe.Segments.SegmentType.Temperature AndAlso d._measureRampRate <> Decimal.MinValue, d._measureRampRate.ToString("0.00"), ""),
                 If(d._segmentType = Recipe.Segments.SegmentType.Temperature, d._allowedRampDev.ToString("0.00"), ""),
                 If(d._segmentType = Recipe.Segments.SegmentType.Duration, dwell.ToString("0.0"), ""),
                 If(d._segmentType = Recipe.Segments.SegmentType.Duration, d._endTempTime.Subtract(d._startTempTime).TotalMinutes.ToString("0.0"), ""),

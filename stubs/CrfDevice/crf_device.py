@@ -317,6 +317,8 @@ class Unit:
         seg = Segment(kind, param, s16(p[5], p[6], 100), p[7])
         if number == len(segs):
             segs.append(seg)
+        elif segs[number].kind == SEG_END and kind != SEG_END and number + 1 < MAX_SEGMENTS:
+            segs.insert(number, seg)  # the End moves on after it: the program stays ended
         else:
             segs[number] = seg
         if kind == SEG_END:

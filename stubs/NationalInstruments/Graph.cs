@@ -14,7 +14,12 @@ namespace NationalInstruments.UI
 
     public enum LineStyle { Dot }
 
-    public enum AxisMode { Fixed, AutoScaleExact }
+    /// <summary>
+    /// How an axis takes its range. AutoScaleLoose, the default, spans the data of the axis's plots
+    /// until the program sets the axis a range of its own after initialisation, which makes it
+    /// Fixed; Fixed shows the range set; AutoScaleExact always spans the data.
+    /// </summary>
+    public enum AxisMode { AutoScaleLoose, Fixed, AutoScaleExact }
 
     /// <summary>Turns an axis value into its label.</summary>
     public abstract class FormatString
@@ -107,6 +112,10 @@ namespace NationalInstruments.UI
                 _range = value;
                 if (Owner != null)
                 {
+                    if (!Owner.Initialising && Mode == AxisMode.AutoScaleLoose)
+                    {
+                        Mode = AxisMode.Fixed;
+                    }
                     Owner.OnAxisRangeChanged(this);
                 }
             }

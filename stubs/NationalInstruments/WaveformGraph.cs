@@ -41,12 +41,17 @@ namespace NationalInstruments.UI.WindowsForms
         public GraphCollection<XAxis> XAxes { get; private set; }
         public GraphCollection<YAxis> YAxes { get; private set; }
 
+        /// <summary>True between BeginInit and EndInit, while the designer sets the graph up.</summary>
+        internal bool Initialising { get; private set; }
+
         public void BeginInit()
         {
+            Initialising = true;
         }
 
         public void EndInit()
         {
+            Initialising = false;
             Invalidate();
         }
 
@@ -84,7 +89,7 @@ namespace NationalInstruments.UI.WindowsForms
 
         private static Range Shown(Scale axis, Plot[] plots)
         {
-            if (axis.Mode != AxisMode.AutoScaleExact)
+            if (axis.Mode == AxisMode.Fixed)
             {
                 return axis.Range;
             }
@@ -121,7 +126,7 @@ namespace NationalInstruments.UI.WindowsForms
                 {
                     continue;
                 }
-                Range px = Shown(plot.XAxis, new Plot[] { plot });
+                Range px = Shown(plot.XAxis, Plots.Where(p => p.XAxis == plot.XAxis).ToArray());
                 Range py = (plot.YAxis ?? y).Range;
                 PointF[] points = plot.Points.Select(p => Map(area, px, py, p.X, p.Y)).ToArray();
                 g.SmoothingMode = plot.AntiAliased ? SmoothingMode.AntiAlias : SmoothingMode.None;

@@ -30,6 +30,32 @@ Public Class ProfileEditorTests
         Return name
     End Function
 
+    ''' <summary>
+    ''' What a segment sets: its type, temperature, and its rate or duration where it has one.
+    ''' </summary>
+    Private Shared Function Describe(ByVal segment As Recipe.Segments) As String
+        Return String.Join(" ", segment.SegType, segment.TargetSP.ToString("0.00"),
+                           If(segment.SegType = Recipe.Segments.SegmentType.Temperature, segment.RampRate.ToString("0.00"), ""),
+                           If(segment.SegType = Recipe.Segments.SegmentType.Duration, segment.Duration.ToString(), ""))
+    End Function
+
+    ''' <summary>
+    ''' The segments of the unit's program number (1 to 10), read back up to its End.
+    ''' </summary>
+    Private Shared Function UnitSegments(ByVal number As Integer) As List(Of String)
+        Dim result As New List(Of String), msg As String = ""
+        Do
+            Dim segment As New Recipe.Segments
+            Assert.False(segment.ReadFendelia(number, result.Count, msg), msg)
+            result.Add(Describe(segment))
+            If segment.SegType = Recipe.Segments.SegmentType.EndProgram Then Return result
+        Loop
+    End Function
+
+    Private Shared Function Described(ByVal program As Recipe.Program) As List(Of String)
+        Return program.Segments.Select(AddressOf Describe).ToList()
+    End Function
+
     Private ReadOnly Property AuditLog As String
         Get
             Return File.ReadAllText(Path.Combine(_p.Home, "CRF Controller", "Events", EventLog.FileName))
@@ -101,16 +127,22 @@ Public Class ProfileEditorTests
                    grid.CurrentCell = grid.Rows(4).Cells(1)
                    e.ButtonDeleteSegment.PerformClick()
                    Assert.Equal(5, grid.Rows.Count)
+                   grid.CurrentCell = grid.Rows(3).Cells(1)
+                   e.ButtonAddSegment.PerformClick()
+                   Assert.Equal(6, grid.Rows.Count)
                End Sub)
+        Dim written As List(Of String) = Described(Recipe.AllPrograms.Instance.Program(1))
         _p.Connected(False)
         _p.Connected(True)
+        Assert.Equal(written, UnitSegments(2))
         Dim again As List(Of Recipe.Segments) = Recipe.AllPrograms.Instance.Program(1).Segments
-        Assert.Equal(5, again.Count)
+        Assert.Equal(6, again.Count)
         Assert.Equal(25D, again(2).TargetSP)
         Assert.Equal(TimeSpan.FromMinutes(25), again(3).Duration)
         Assert.True(again(3).Alarm)
         Assert.True(again(3).EventOuts.GetValue(Recipe.EventOut.BitOffsets.NucLightOn))
-        Assert.Equal(Recipe.Segments.SegmentType.EndProgram, again(4).SegType)
+        Assert.Equal(Recipe.Segments.SegmentType.Temperature, again(4).SegType)
+        Assert.Equal(Recipe.Segments.SegmentType.EndProgram, again(5).SegType)
         _p.Connected(False)
     End Sub
 
@@ -169,40 +201,54 @@ Public Class ProfileEditorTests
         _p.Run(Sub()
                    Dim e As UC_ProfileEditor = Editor()
                    ProfileButtons(e)(6).PerformClick()
+                   e.ButtonClearProfile.PerformClick()
                    e.ButtonLoadProfile.PerformClick()
                End Sub)
+        Dim saved As New Recipe.Program
+        Assert.True(Recipe.Program.LoadData(pro, saved))
         Assert.Equal("Profile 6", UnitProfileName(7))
-        Assert.Equal(14D, Recipe.AllPrograms.Instance.Program(6).Segments(1).TargetSP)
+        Assert.Equal(Described(saved), UnitSegments(7))
 
         _p.Driver.FilePaths.Enqueue(bck)
         _p.Run(Sub() Editor().ButtonBackup.PerformClick())
         Dim backup As New Recipe.AllPrograms
         Assert.True(Recipe.AllPrograms.LoadData(bck, backup))
-        backup.Program(0).Profile.Name = "From backup"
-        backup.Program(1).Profile.Name = "Not chosen"
+        Dim untouched As List(Of String) = UnitSegments(4)
+        backup.Program(3).Profile.Name = "Not chosen"
         Recipe.AllPrograms.SaveData(bck, backup)
+        _p.Run(Sub()
+                   Dim e As UC_ProfileEditor = Editor()
+                   For Each idx As Integer In {1, 2}
+                       ProfileButtons(e)(idx).PerformClick()
+                       e.ButtonClearProfile.PerformClick()
+                   Next
+               End Sub)
+        Assert.Equal(2, Recipe.AllPrograms.Instance.Program(2).Segments.Count)
+        Assert.Equal("Profile3", UnitProfileName(3))
+        Assert.Equal(2, UnitSegments(3).Count)
         _p.Driver.FilePaths.Enqueue(bck)
         _p.Driver.Handlers(GetType(FrmRestoreSelection)) = Sub(f)
-                                                               For Each box As CheckBox In f.Controls.OfType(Of CheckBox).Skip(1)
-                                                                   box.Checked = False
+                                                               Dim boxes As CheckBox() = f.Controls.OfType(Of CheckBox).ToArray()
+                                                               For idx As Integer = 0 To boxes.Length - 1
+                                                                   boxes(idx).Checked = idx = 1 OrElse idx = 2
                                                                Next
                                                                f.Controls.OfType(Of Button).First(Function(b) b.Text = "Restore").PerformClick()
                                                            End Sub
         _p.Run(Sub() Editor().ButtonRestore.PerformClick())
-        Assert.Equal("From backup", UnitProfileName(1))
-        Assert.NotEqual("Not chosen", UnitProfileName(2))
+        For Each number As Integer In {2, 3}
+            Assert.Equal(backup.Program(number - 1).Profile.Name, UnitProfileName(number))
+            Assert.Equal(Described(backup.Program(number - 1)), UnitSegments(number))
+        Next
+        Assert.NotEqual("Not chosen", UnitProfileName(4))
+        Assert.Equal(untouched, UnitSegments(4))
 
         _p.Run(Sub() Editor().ButtonFactorRestore.PerformClick())
-        Assert.Equal("Profile 1", UnitProfileName(1))
-        Assert.Equal("Profile 7", UnitProfileName(7))
-
-        _p.Run(Sub()
-                   Dim e As UC_ProfileEditor = Editor()
-                   ProfileButtons(e)(2).PerformClick()
-                   e.ButtonClearProfile.PerformClick()
-               End Sub)
-        Assert.Equal(2, Recipe.AllPrograms.Instance.Program(2).Segments.Count)
-        Assert.Equal("Profile3", UnitProfileName(3))
+        Dim factory As New Recipe.AllPrograms
+        Assert.True(Recipe.AllPrograms.LoadData(DefaultPaths.AppFolder & "Factory Restore/03/FactoryRestore.rst", factory))
+        For number As Integer = 1 To 10
+            Assert.Equal(factory.Program(number - 1).Profile.Name, UnitProfileName(number))
+            Assert.Equal(Described(factory.Program(number - 1)), UnitSegments(number))
+        Next
         For Each entry As String In {"ProfileSaved", "ProfileLoaded", "BackupProfiles", "RestoreProfiles", "FactoryRestore", "Clear Profile"}
             Assert.Contains(entry, AuditLog)
         Next

@@ -83,6 +83,19 @@ Public Class ReportTests
     End Sub
 
     <Fact>
+    Public Sub ARampWithoutSamplesShowsNoMeasuredRate()
+        Dim stopped As TestReport = Run(4)
+        stopped.RecordedData.RemoveAll(Function(sample) sample.StepNumber = 3)
+        _p.Run(Sub()
+                   Dim r As UC_Report = Report()
+                   r.ShowReport(stopped)
+                   Dim lastRamp As DataGridViewRow = r.DataGridViewAnalysis.Rows(2)
+                   Assert.Equal("", lastRamp.Cells(3).Value)
+                   Assert.Equal("2.00", lastRamp.Cells(2).Value)
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub DesignedHeaderAndTheRunAppearInThePdfAndTheTsv()
         Dim logo As String = Path.Combine(_p.Home, "logo.png")
         Using bmp As New Drawing.Bitmap(40, 20)
