@@ -97,6 +97,9 @@ Public Class ProfileGridControl
         _selectedProfile = index
     End Sub
 
+    ''' <summary>
+    ''' Shows the selected program's segments, then raises UpdateButtonNames for the profile shown.
+    ''' </summary>
     Public Sub RefreshAllSegments()
         _refreshing = True
         Grid.Rows.Clear()
@@ -105,6 +108,7 @@ Public Class ProfileGridControl
             RefreshSingleSegment(idx, Segments(idx))
         Next
         _refreshing = False
+        RaiseEvent UpdateButtonNames()
     End Sub
 
     Public Sub RefreshSingleSegment(ByVal row As Integer, ByVal segment As Recipe.Segments)

@@ -148,7 +148,7 @@ Partial Public Class UC_Diagnostics
                 TextBoxResponseDec.Text &= " SecondLeftInSegment:" & SecondsLeftInSegment
 
                 ' Add to the table.
-                DataGridViewMeter.Rows.Insert(0, Now.ToString("HH:mm:ss"), SetPoint.ToString, TemperatureMeasured.ToString, CurrentSegmentType.ToString, IIf(ReadyLight, "True", "False"), IIf(NucleateEnergise, "True", "False"), IIf(CrystalEnergise, "True", "False"), IIf(CirculatorFlow, "True", "False"), IIf(SpareOutput, "True", "False"), FPSCStatus.ToString, HeaterPower.ToString, CoolingPower.ToString, CurrentState.ToString, CurrentProfile.ToString, CurrentSegment.ToString, SecondsLeftInProfile.ToString)
+                DataGridViewMeter.Rows.Insert(0, Now.ToString("HH:mm:ss"), SetPoint.ToString, TemperatureMeasured.ToString, CurrentSegmentType.ToString, IIf(ReadyLight, "True", "False"), IIf(NucleateEnergise, "True", "False"), IIf(CrystalEnergise, "True", "False"), IIf(CirculatorFlow, "True", "False"), IIf(SpareOutput, "True", "False"), FPSCStatus.ToString, HeaterPower.ToString, CoolingPower.ToString, CurrentState.ToString, CurrentProfile.ToString, CurrentSegment.ToString, SecondsLeftInProfile.ToString, SecondsLeftInSegment.ToString)
 
                 ' Caluclate profile time as we are updating the charts
                 If LastSampleTime <> DateTime.FromOADate(0) Then

@@ -197,6 +197,7 @@ Public Class UC_Monitor
         Dim idx As Integer = options.GetProgramIndex()
         If idx < 0 Then Exit Sub
         ComboBoxProfile.SelectedIndex = idx
+        ComboBoxProfile_SelectedIndexChanged(ComboBoxProfile, EventArgs.Empty)
         msg = Serial.Instance.CopyProfileFendelia(1, idx + 1, SelectedProgram.Profile.Name, response)
         If msg = "" Then msg = Serial.Instance.SetStateFendelia(Status.Status_enum.Start, response)
         If msg <> "" Then

@@ -180,6 +180,20 @@ Public Class ProfileEditorTests
         Assert.Contains(_p.Driver.Messages, Function(m) m.StartsWith("The head selected for this profile is not the same as fitted"))
         Assert.Equal(7, Recipe.AllPrograms.Instance.Program(4).Profile.HeadNumber)
         Assert.Equal(10D, Recipe.AllPrograms.Instance.Program(4).Segments(1).TargetSP)
+        _p.Run(Sub()
+                   Dim e As UC_ProfileEditor = Editor()
+                   Dim grid As DataGridView = e.ProfileGridControl1.Grid
+                   For Each index As Integer In {0, 4}
+                       ProfileButtons(e)(index).PerformClick()
+                       Dim program As Recipe.Program = Recipe.AllPrograms.Instance.Program(index)
+                       Assert.Equal(program.Profile.HeadNumber, CInt(CType(e.ComboBoxHead.SelectedItem, DictionaryEntry).Value))
+                       grid.CurrentCell = grid.Rows(1).Cells(2)
+                       grid.BeginEdit(True)
+                       grid.EditingControl.Text = "20"
+                       grid.EndEdit()
+                       Assert.Equal(If(index = 4, 10D, 20D), program.Segments(1).TargetSP)
+                   Next
+               End Sub)
         Config.Instance.RangeList.RangeModel(7).TemperatureRange.Max = 25
         _p.Connected(False)
     End Sub
