@@ -3,6 +3,7 @@ Imports System.IO
 Imports System.Threading
 Imports Xunit
 
+<Collection("System event log")>
 Public Class ConversionTests
     <Fact>
     Public Sub IEEFloatConvertsBothWays()

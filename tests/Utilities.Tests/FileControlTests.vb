@@ -2,6 +2,7 @@ Imports System.IO
 Imports CRF1
 Imports Xunit
 
+<Collection("System event log")>
 Public Class FileControlTests
     Private ReadOnly _folder As String = Path.Combine(Path.GetTempPath(), "crf-files-" & Guid.NewGuid().ToString("N"))
 
