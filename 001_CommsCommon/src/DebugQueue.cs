@@ -36,7 +36,8 @@ namespace CommsCommon
             {
                 if (_instance == null)
                 {
-                    _instance = new DebugQueue();
+                    // Only the first instance made is kept, even when two threads get here at once.
+                    System.Threading.Interlocked.CompareExchange(ref _instance, new DebugQueue(), null);
                 }
                 return _instance;
             }
@@ -76,11 +77,13 @@ namespace CommsCommon
                 // order.
                 new System.Threading.Thread(() =>
                 {
-                    // The event is read when the thread runs, not when Add was called, so a
-                    // listener attached in between still receives this entry.
-                    if (DebugAddedEvent != null)
+                    // The event is read once, when the thread runs, not when Add was called, so a
+                    // listener attached in between still receives this entry, and one removed
+                    // after the read still does.
+                    DebugAddedDelegate handler = DebugAddedEvent;
+                    if (handler != null)
                     {
-                        DebugAddedEvent(this, di);
+                        handler(this, di);
                     }
 
                 }).Start();

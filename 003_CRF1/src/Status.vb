@@ -294,7 +294,9 @@ Public Class Status
         _Device.UnitType = String.Empty
         _Device.HeadFitted = String.Empty
         _Device.FirmwareVersion = String.Empty
+        _Device.UnitDescription = String.Empty
         _Device.IsCRF1 = False
+        _Device.IsCRFT = False
     End Sub
 
     ''' <summary>

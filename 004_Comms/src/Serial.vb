@@ -719,18 +719,20 @@ Public Class Serial
             End If
 
             If posData.Type = EurothermConfigData.DataType.Float32IEE Then
-                Dim value As Object = New UShort(1) {}
-                value(0) = CLng(valueToWrite) >> 16
-                value(1) = CLng(valueToWrite) And &HFF
+                ' The high word first. Each word goes as the Short that WriteDevice sends, taken
+                ' from BitConverter's little-endian bytes, so no bit of either word is lost.
+                Dim value As Object = New Short(1) {}
+                value(0) = BitConverter.ToInt16(BitConverter.GetBytes(CLng(valueToWrite)), 2)
+                value(1) = BitConverter.ToInt16(BitConverter.GetBytes(CLng(valueToWrite)), 0)
                 WriteDevice(posData.Address, 2, value)
             ElseIf posData.Type = EurothermConfigData.DataType.Float32 Then
                 Dim byteData As Integer
                 byteData = Utilities.IEEFloat.Convert(CDec(valueToWrite))
 
-                Dim value As Object = New UShort(1) {}
+                Dim value As Object = New Short(1) {}
 
-                value(0) = byteData >> 16
-                value(1) = byteData And &HFF
+                value(0) = BitConverter.ToInt16(BitConverter.GetBytes(byteData), 2)
+                value(1) = BitConverter.ToInt16(BitConverter.GetBytes(byteData), 0)
 
                 WriteDevice(posData.Address, 2, value)
             ElseIf posData.Type = EurothermConfigData.DataType.Int16 Then
@@ -1687,7 +1689,7 @@ Public Class Serial
 
         ' D is read only when the payload is longer than six bytes; otherwise D keeps the
         ' value passed in.
-        If Direction = 0 Then
+        If Direction = 0 And Result = "" Then
             P = BytesToDouble(response(2), response(3), 100)
             I = BytesToDouble(response(4), response(5), 10000)
             'Assuming that firewall is saying D is present, 30Jan2012
@@ -2100,9 +2102,9 @@ Public Class Serial
         Next
 
         If Bytes.Length > 0 Then
-            Debug.Print(Str + Chr(Bytes(0)) + "-[" + sbhex.ToString() + "]-'" + sbstr.ToString() + "'-" + Now.ToString("hh:MM:ss"))
+            Debug.Print(Str + Chr(Bytes(0)) + "-[" + sbhex.ToString() + "]-'" + sbstr.ToString() + "'-" + Now.ToString("HH:mm:ss"))
         Else
-            Debug.Print(Str + "Bytes is zero length! -" + Now.ToString("hh:MM:ss"))
+            Debug.Print(Str + "Bytes is zero length! -" + Now.ToString("HH:mm:ss"))
         End If
     End Sub
 
@@ -2159,15 +2161,20 @@ Public Class Serial
         ' port, and WriteFendelia counts that as a failed attempt and tries again.
         Static WriteFendeliaIsAlreadyInUse As Boolean = False
         Dim i As Integer
+        Dim alreadyInUse As Boolean
 
-        If WriteFendeliaIsAlreadyInUse = True Then
+        ' The flag is tested and set under LockObj, so two callers cannot both find it clear.
+        SyncLock LockObj
+            alreadyInUse = WriteFendeliaIsAlreadyInUse
+            If Not alreadyInUse Then WriteFendeliaIsAlreadyInUse = True
+        End SyncLock
+
+        If alreadyInUse = True Then
             Thread.Sleep(250)
             result = "in function"
             Return result
         End If
 
-
-        WriteFendeliaIsAlreadyInUse = True
 
         ' Write to port
         '-------------------------------------------------

@@ -42,7 +42,10 @@ Public Class Datalogging
     Public Sub EndLogging()
         If _myTimerLogEvent.Enabled Then
             _myTimerLogEvent.Stop()
-            SaveLog()
+            ' A tick already running adds its sample before the save, not during it.
+            SyncLock _currentTestLog
+                SaveLog()
+            End SyncLock
         End If
     End Sub
     Public Property Report() As TestReport
@@ -82,7 +85,9 @@ Public Class Datalogging
         If ts.TotalSeconds >= 0 Then
 #End If
         'DataLogging
-        _currentTestLog.AddData(CDec(CRF1.Status.Instance.PlateTemperature), CDec(CRF1.Status.Instance.SetTemperature), CDec(CRF1.Status.Instance.HeaterPower), CByte(CRF1.Status.Instance.CurrentSegment), ts, CDec(CRF1.Status.Instance.HeaterPower), CDec(CRF1.Status.Instance.CoolerPower), CRF1.Status.Instance.FPSCStatus)
+        SyncLock _currentTestLog
+            _currentTestLog.AddData(CDec(CRF1.Status.Instance.PlateTemperature), CDec(CRF1.Status.Instance.SetTemperature), CDec(CRF1.Status.Instance.HeaterPower), CByte(CRF1.Status.Instance.CurrentSegment), ts, CDec(CRF1.Status.Instance.HeaterPower), CDec(CRF1.Status.Instance.CoolerPower), CRF1.Status.Instance.FPSCStatus)
+        End SyncLock
 #If Not DEBUG Then
         End If
 #End If

@@ -27,7 +27,7 @@ Public Class FrmRunOptions
         ' The preview uses the time at construction. GetFullPath builds the name again, so the two
         ' can differ.
         TextBoxExample.Text = CreateFileName()
-        CbLogRate.ValueMember = CStr(CRF1.Config.Instance.Application.Log.LogRate)
+        CbLogRate.SelectedItem = CStr(CRF1.Config.Instance.Application.Log.LogRate)
 
     End Sub
 
@@ -54,7 +54,7 @@ Public Class FrmRunOptions
     ''' <summary>
     ''' Returns the log rate to the data logger
     ''' </summary>
-    ''' <returns>1,2,3,5,10 or 1 if Invalid index</returns>
+    ''' <returns>1,2,3,5,10,15,30,60 or 1 if Invalid index</returns>
     Public Function GetDatalogRate() As Integer
         ' This maps the list position, not the item text. Nothing selected (-1) gives 1.
         Select Case CbLogRate.SelectedIndex
@@ -68,6 +68,12 @@ Public Class FrmRunOptions
                 Return 5
             Case 4
                 Return 10
+            Case 5
+                Return 15
+            Case 6
+                Return 30
+            Case 7
+                Return 60
             Case Else
                 Return 1
         End Select

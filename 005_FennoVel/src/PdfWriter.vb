@@ -87,7 +87,7 @@ Public Class PdfWriter
         Dim currentCell As iTextSharp.text.pdf.PdfPCell = New iTextSharp.text.pdf.PdfPCell
 
         currentCell.HorizontalAlignment = iTextSharp.text.Element.ALIGN_CENTER
-        currentCell.VerticalAlignment = iTextSharp.text.Element.ALIGN_CENTER
+        currentCell.VerticalAlignment = iTextSharp.text.Element.ALIGN_MIDDLE
         currentCell.Border = iTextSharp.text.Rectangle.BOX
         currentCell.BorderWidth = 0
         currentCell.PaddingBottom = 10
@@ -101,7 +101,7 @@ Public Class PdfWriter
         Dim currentCell As iTextSharp.text.pdf.PdfPCell = New iTextSharp.text.pdf.PdfPCell
 
         currentCell.HorizontalAlignment = iTextSharp.text.Element.ALIGN_CENTER
-        currentCell.VerticalAlignment = iTextSharp.text.Element.ALIGN_CENTER
+        currentCell.VerticalAlignment = iTextSharp.text.Element.ALIGN_MIDDLE
         currentCell.Border = iTextSharp.text.Rectangle.BOX
         currentCell.BorderWidth = 1
         currentCell.AddElement(New Paragraph(_text, FontFactory.GetFont("Times", 12)))
@@ -109,8 +109,8 @@ Public Class PdfWriter
     End Function
 
     ''' <summary>
-    ''' Any existing file is deleted first, and FileMode.Create truncates it as well. Exceptions
-    ''' from both steps are caught here and never reach the caller.
+    ''' Any existing file is deleted first, and FileMode.Create truncates it as well. A failure to
+    ''' delete is ignored; a failure to open the file or to write the header reaches the caller.
     ''' </summary>
     Public Sub OpenPdf(ByRef _fileName As String, ByRef _report As aReportTemplate, ReportName As String)
 
@@ -158,7 +158,7 @@ Public Class PdfWriter
                 document.Add(datatable)
 
             Catch ex As Exception
-
+                Throw
             End Try
         Finally
 
@@ -324,9 +324,7 @@ Public Class PdfWriter
         nestedTable.SetWidths(width)
 
         'table header
-        Dim column As System.Windows.Forms.DataGridViewTextBoxColumn
-        ' Every grid column must be a DataGridViewTextBoxColumn; any other column type fails this
-        ' cast.
+        Dim column As System.Windows.Forms.DataGridViewColumn
         For Each column In _data.Columns
             nestedTable.AddCell(TableCell(column.HeaderText))
         Next

@@ -148,9 +148,9 @@ Public Class ProfileGraphControl
             ' Matches the bottom of the Y axis range.
             Dim prevSetPoint As Int16 = -100
             fullProfileMaxTime = New TimeSpan(0, 0, 0)
-            ' PlateSP starts at 0 here, while the other two methods start from the first segment's
-            ' TargetSP. A leading ramp is therefore timed from 0.
-            Dim PlateSP As Int16
+            ' PlateSP starts from the first segment's TargetSP, as in the other two methods, so a
+            ' leading ramp is timed from there.
+            Dim PlateSP As Int16 = _segments(0).TargetSP
             For i = 0 To _segments.Count - 1
                 Dim aSegment As Segments = _segments(i)
                 'plot on the profile graph the duration in seconds with the setpoint
@@ -512,14 +512,14 @@ Public Class ProfileGraphControl
                     Dim currentRange As Double = WaveformGraphProfile.XAxes(0).Range.Maximum - WaveformGraphProfile.XAxes(0).Range.Minimum
                     ' Each click divides the current visible range by the new level, so the zoom
                     ' compounds. Example: 0-3600 visible, click at 1800, level 2: newRange 1800,
-                    ' half 900, giving a window of 900 to 3600.
+                    ' half 900, giving a window of 900 to 2700.
                     Dim newRange As Double = currentRange / zoomLevel
                     Dim halfRange As Double = newRange / 2
                     If xPos >= halfRange Then
                         zoomMin = xPos - halfRange
-                        ' The window runs from half a range before the click to a full range after
+                        ' The window runs from half a range before the click to half a range after
                         ' it.
-                        zoomMax = xPos + newRange
+                        zoomMax = xPos + halfRange
                     Else
                         ' If the click is closer than half a range to zero, the window starts at 0
                         ' instead of going negative.

@@ -100,7 +100,7 @@ Partial Public Class UC_Diagnostics
                 Clipboard.SetDataObject(regRd.ToString())
             End If
         Catch ex As Exception
-
+            MessageBox.Show("Copy Error - " + ex.Message, "Copy Data", MessageBoxButtons.OK, MessageBoxIcon.Hand)
         End Try
     End Sub
 

@@ -215,9 +215,9 @@ Partial Class UC_Diagnostics
             writeData(2) = Short.Parse(NTbYear.Text)
             writeData(3) = Short.Parse(NTbWeek.Text)
             writeData(4) = Short.Parse(NtbUnit.Text)
-            ' With no item selected, SelectedIndex is -1 and that value goes into the sixth
-            ' register.
-            writeData(5) = Cb_SubAssembly.SelectedIndex
+            ' With no item selected, SelectedIndex is -1, which CUShort refuses like the fields
+            ' above.
+            writeData(5) = CUShort(Cb_SubAssembly.SelectedIndex)
 
         Catch ex As Exception
             Dim popupMessage As String = String.Format("Invalid data entry, please ensure all fields are correct")
@@ -262,12 +262,11 @@ Partial Class UC_Diagnostics
 
             ' Create an event log entry
             cEventLog.Write("Read Error - " + ex.Message, cEventLog.EventID.Warning_Connection, EventLogEntryType.Warning)
-
+            Exit Sub
         End Try
 
-        ' These fields are filled even after a failed read. readData then holds zeros unless
-        ' ReadDevice wrote into it. The padding gives fixed widths, e.g. week 7 shows as "07" and
-        ' unit 5 as "005".
+        ' These fields are filled only after a good read. The padding gives fixed widths, e.g.
+        ' week 7 shows as "07" and unit 5 as "005".
         NtbModel.Text = String.Format("{0:0}", readData(0))
         NtbVariant.Text = String.Format("{0:00}", readData(1))
         NTbYear.Text = String.Format("{0:00}", readData(2))
@@ -447,10 +446,14 @@ Partial Class UC_Diagnostics
         Dim rx() As Byte = New Byte(256) {}
         Dim tx() As Byte = New Byte(256) {}
 
-        ' Implicit conversion from text uses the current culture. Non-numeric text throws here,
-        ' before SetDataFendelia is called.
-        Dim slope As Single = RichTextBoxSlope.Text
-        Dim offset As Single = RichTextBoxOffset.Text
+        ' The text is read in the current culture. Non-numeric text is refused here, before
+        ' SetDataFendelia is called.
+        Dim slope As Single
+        Dim offset As Single
+        If Not Single.TryParse(RichTextBoxSlope.Text, slope) OrElse Not Single.TryParse(RichTextBoxOffset.Text, offset) Then
+            MsgBox("Invalid data entry, please ensure all fields are correct", vbOKOnly, "Error")
+            Exit Sub
+        End If
 
         Dim result As String = Serial.Instance.SetDataFendelia(TextBoxName.Text, NumericUpDownYear.Value, NumericUpDownWeek.Value, NumericUpDownSN.Value, slope, offset, rx)
         If result <> "" Then
@@ -653,8 +656,9 @@ Partial Class UC_Diagnostics
 
         Dim rx() As Byte = New Byte(256) {}
         Dim tx() As Byte = New Byte(256) {}
-        If TextBoxProfileName.TextLength < 1 Then
+        If TextBoxProfileProfileName.TextLength < 1 Then
             MsgBox("The profile name has to be at least one letter!", vbOKOnly + MsgBoxStyle.Exclamation, "Error")
+            Exit Sub
         End If
         Dim result As String = Serial.Instance.SetProfileFendelia(NumericUpDownProfileNo.Value, NumericUpDownProfileHead.Value, TextBoxProfileProfileName.Text, CheckBoxShortForm.Checked, rx)
         If result <> "" Then

@@ -485,9 +485,13 @@ Partial Public Class UC_Diagnostics
         Dim RXData(256) As Byte
 
         Dim display As String
-        ' Implicit conversion turns the text into Single using the current culture, so text that
-        ' is not a number throws before any command is sent.
-        Dim X2Value As Single = RichTextBoxX2Head.Text, XValue As Single = RichTextBoxXHead.Text, CValue As Single = RichTextBoxCHead.Text
+        ' The text is read as Single in the current culture. Text that is not a number is refused
+        ' before any command is sent.
+        Dim X2Value As Single, XValue As Single, CValue As Single
+        If Not Single.TryParse(RichTextBoxX2Head.Text, X2Value) OrElse Not Single.TryParse(RichTextBoxXHead.Text, XValue) OrElse Not Single.TryParse(RichTextBoxCHead.Text, CValue) Then
+            MsgBox("Invalid data entry, please ensure all fields are correct", MsgBoxStyle.OkOnly, "Error")
+            Exit Sub
+        End If
 
         display = Comms.Serial.Instance.SetHeadFendelia(NumericUpDownRangeHead.Value, NumericUpDownRangeVersion.Value, X2Value, XValue, CValue, NumericUpDownMinTempHead.Value, NumericUpDownMaxTempHead.Value, NumericUpDownMaxRateHeadCooling.Value, NumericUpDownMaxRateHeadHeating.Value, TXData)
 

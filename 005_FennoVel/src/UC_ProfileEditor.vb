@@ -63,10 +63,10 @@ Public Class UC_ProfileEditor
     Private Sub LoadAllProgramsEvent(ByVal sender As Object)
         Try
             ' May be raised off the UI thread. Invoke runs the reload synchronously on the form's
-            ' thread. Any exception, including a failed cast of sender, is discarded.
+            ' thread. Any exception, including a failed cast of sender, is shown to the user.
             CType(sender, FrmLoadAllPrograms).Invoke(New LoadAllProgramsEventDelegate(AddressOf LoadAllProgramsEvent1), New Object() {sender})
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Profile Load Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -247,7 +247,7 @@ Public Class UC_ProfileEditor
         'append the unit type
         If Not CRF1.Status.Instance.Device.UnitType Is Nothing Or Not CRF1.Status.Instance.Device.HeadProfile Is Nothing Then
             ' A HeadProfile of "99" is written as "Special" instead of the number.
-            If CRF1.Status.Instance.Device.HeadProfile.Equals("99") Then
+            If "99".Equals(CRF1.Status.Instance.Device.HeadProfile) Then
                 sb.Append(CRF1.Status.Instance.Device.UnitType + "Special")
             Else
                 sb.Append(CRF1.Status.Instance.Device.UnitType + CRF1.Status.Instance.Device.HeadProfile)
@@ -334,15 +334,18 @@ Public Class UC_ProfileEditor
                     Comms.Serial.Instance.PauseStatusInfo = True
                     ' _selectedProfile is set before UpdateProfile and UpdateAllSegments because
                     ' both write the selected index. The whole Program object from the file
-                    ' replaces the current one. The first device write that fails ends the sub.
+                    ' replaces the current one. The first device write that fails ends the sub,
+                    ' with status polling resumed.
                     For idx As Integer = 0 To Status.Instance.Device.NumberOfPrograms - 1
                         If frm(idx) Then
                             _selectedProfile = idx
                             ProfileGridControl1.SelectProfile(_selectedProfile)
                             Recipe.AllPrograms.Instance.Program(_selectedProfile) = tempAllPrograms.Program(_selectedProfile)
                             If Comms.Serial.Instance.Port.IsOpen Then
-                                If Not UpdateProfile() Then Exit Sub
-                                If Not UpdateAllSegments() Then Exit Sub
+                                If Not UpdateProfile() OrElse Not UpdateAllSegments() Then
+                                    Comms.Serial.Instance.PauseStatusInfo = False
+                                    Exit Sub
+                                End If
                                 ' The first profile written sets the start temperature later
                                 ' applied to every profile, and zero means "not yet taken". If
                                 ' profiles 2 and 5 are restored with start temperatures 0 and 4,
@@ -444,8 +447,10 @@ Public Class UC_ProfileEditor
                     ProfileGridControl1.SelectProfile(_selectedProfile)
                     Recipe.AllPrograms.Instance.Program(_selectedProfile) = tempAllPrograms.Program(_selectedProfile)
                     If Comms.Serial.Instance.Port.IsOpen Then
-                        If Not UpdateProfile() Then Exit Sub
-                        If Not UpdateAllSegments() Then Exit Sub
+                        If Not UpdateProfile() OrElse Not UpdateAllSegments() Then
+                            Comms.Serial.Instance.PauseStatusInfo = False
+                            Exit Sub
+                        End If
                     End If
                 Next
                 Comms.Serial.Instance.PauseStatusInfo = False
@@ -933,7 +938,7 @@ Public Class UC_ProfileEditor
         ProfileGridControl1.ApplyRanges()
         CheckSegmentsWithinRange(_selectedProfile)
         'record event log before updating
-        Dim line As String = Recipe.AllPrograms.Instance.Program(CInt(_selectedProfile)).Profile.Name + " - Clear Profile"
+        Dim line As String = Recipe.AllPrograms.Instance.Program(CInt(_selectedProfile)).Profile.Name + " - Change Head"
         Dim ev As New EventLog(CRF1.Config.Instance.User.ID, EventLog.EventID.ProfileEditied, line)
         EventLog.WriteEventLog(ev)
     End Sub

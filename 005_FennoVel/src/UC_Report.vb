@@ -153,7 +153,12 @@ Public Class UC_Report
     ''' </summary>
     Public Sub SavePdf(ByVal path As String)
         Dim pdf As New PdfWriter
-        pdf.OpenPdf(path, Config.Instance.Application.ReportTemplate, "Run Report")
+        Try
+            pdf.OpenPdf(path, Config.Instance.Application.ReportTemplate, "Run Report")
+        Catch ex As Exception
+            MessageBox.Show("Unable to write " & path & ": " & ex.Message, "Report", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return
+        End Try
         pdf.AddSpace()
         pdf.AddDictionary(Details(_report))
         pdf.AddSpace()

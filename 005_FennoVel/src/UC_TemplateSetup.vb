@@ -37,17 +37,16 @@ Public Class UC_TemplateSetup
             ' sPath receives the full path of the chosen file and oImgFile only its name; the
             ' configuration stores the name, and the copy uses the full path.
             If ShowFileDialog(sPath, oImgFile) Then
-                TbLogo.Text = oImgFile
-
                 ' Re-select this panel's area, since another panel may have changed Index since
-                ' Load.
+                ' Load. The name is kept only once the image is copied.
                 Config.Instance.Application.ReportTemplate.Area.Index = _index
-                Config.Instance.Application.ReportTemplate.Area.ImageFilename = oImgFile
                 Config.Instance.Application.ReportTemplate.Area.CopyImage(sPath)
+                Config.Instance.Application.ReportTemplate.Area.ImageFilename = oImgFile
+                TbLogo.Text = oImgFile
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show("Unable to copy the image: " & ex.Message, "Report Template", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

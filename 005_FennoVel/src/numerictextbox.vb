@@ -13,6 +13,7 @@ Public Class NumericTextBox
 
     Protected Overrides Sub OnKeyPress(ByVal e As System.Windows.Forms.KeyPressEventArgs)
         If nonNumberEntered = True Then e.Handled = True
+        MyBase.OnKeyPress(e)
     End Sub
 
     ''' <summary>
@@ -25,7 +26,7 @@ Public Class NumericTextBox
         ' This blocks digits too, since Shift with a top-row digit types a symbol.
         If e.Shift OrElse e.Alt Then   ' Disallow both the Shift and the Alt key from here now.
             nonNumberEntered = True
-        Else                ' Allow the Control key, for example, to allow Ctlr + V to do its magic.
+        ElseIf Not e.Control Then   ' Allow the Control key, for example, to allow Ctlr + V to do its magic.
             If (e.KeyCode < Keys.D0 OrElse e.KeyCode > Keys.D9) AndAlso (e.KeyCode < Keys.NumPad0 OrElse e.KeyCode > Keys.NumPad9) Then
 
                 If e.KeyCode <> Keys.Back Then
@@ -35,6 +36,7 @@ Public Class NumericTextBox
             End If
         End If
 
+        MyBase.OnKeyDown(e)
     End Sub
 
 End Class

@@ -90,6 +90,14 @@ Public Class ErrorPathTests
     End Sub
 
     <Fact>
+    Public Sub ErrorReplyToAReadKeepsTheTerms()
+        AnswerWith({Asc("E"), 11}, False)
+        Dim r(256) As Byte, p As Double = 1.5, i As Double = 2.5, d As Double = 3.5, status As Byte
+        Assert.NotEqual("", Serial.Instance.PandIFendelia(0, p, i, d, status, r))
+        Assert.Equal({1.5, 2.5}, {p, i})
+    End Sub
+
+    <Fact>
     Public Sub WrongCommandEchoIsReported()
         AnswerWith({Asc("M"), 0}, False)
         Dim r(256) As Byte

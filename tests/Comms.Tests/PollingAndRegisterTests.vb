@@ -91,6 +91,12 @@ Public Class PollingAndRegisterTests
         Serial.Instance.ReadDevice(21365, 16, name)
         Assert.Equal("Profile 1", name.TrimEnd(ChrW(0)))
 
+        Serial.Instance.SetData(New EurothermConfigData(9010, EurothermConfigData.DataType.Float32, 1, Nothing, Nothing), -1.1)
+        Serial.Instance.SetData(New EurothermConfigData(9012, EurothermConfigData.DataType.Float32IEE, 1, Nothing, Nothing), 100000)
+        Dim words(3) As UShort
+        Serial.Instance.ReadDevice(9010, 4, words)
+        Assert.Equal(New UShort() {&HBF8C, &HCCCD, 1, &H86A0}, words)
+
         Serial.Instance.SetData(Config.Instance.CommsAddrs.StartTemperature, -12.5)
         Serial.Instance.PauseStatusInfo = False
         Serial.Instance.CRFTimerUpdate()

@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Reflection
 Imports CRF1
 Imports Comms
 Imports Xunit
@@ -57,6 +58,45 @@ Public Class DiagnosticsTests
         Dim lines As String() = File.ReadAllLines(csv)
         Assert.StartsWith("""Time""", lines(0))
         Assert.Equal(17, lines(1).Split(","c).Length)
+    End Sub
+
+    <Fact>
+    Public Sub EntriesThatAreNotValidAreRefusedBeforeAnythingIsSent()
+        _p.Driver.Messages.Clear()
+        _p.Run(Sub()
+                   Dim d As UC_Diagnostics = Diagnostics()
+                   d.TabControlCtrlType.SelectedTab = d.TabPageFendelia
+                   d.ButtonOpenCommPort.PerformClick()
+                   d.TextBoxResponseHex.Text = ""
+                   d.TextBoxProfileProfileName.Text = ""
+                   d.ButtonSetProfile.PerformClick()
+                   d.RichTextBoxSlope.Text = "abc"
+                   d.ButtonSetData.PerformClick()
+                   d.TabControlCtrlType.SelectedTab = d.FendeliaRanges
+                   d.RichTextBoxX2Head.Text = ""
+                   d.ButtonSetHead.PerformClick()
+                   Assert.Equal("", d.TextBoxResponseHex.Text)
+                   d.TabControlCtrlType.SelectedTab = d.TabPageFendelia
+                   d.ButtonCloseCommPort.PerformClick()
+               End Sub)
+        Assert.Equal({"The profile name has to be at least one letter!", "Invalid data entry, please ensure all fields are correct",
+                      "Invalid data entry, please ensure all fields are correct"}, _p.Driver.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub SerialNumberBoxesTakeDigitsAndRaiseTheirKeyEvents()
+        _p.Run(Sub()
+                   Dim box As NumericTextBox = Diagnostics().NtbUnit
+                   Dim raised As New List(Of String)
+                   AddHandler box.KeyDown, Sub(sender, e) raised.Add("down " & e.KeyCode.ToString())
+                   AddHandler box.KeyPress, Sub(sender, e) raised.Add("press " & e.KeyChar & " " & e.Handled.ToString())
+                   Dim flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+                   For Each key As Keys In {Keys.D5, Keys.A}
+                       GetType(NumericTextBox).GetMethod("OnKeyDown", flags).Invoke(box, {New KeyEventArgs(key)})
+                       GetType(NumericTextBox).GetMethod("OnKeyPress", flags).Invoke(box, {New KeyPressEventArgs(Char.ToLower(ChrW(key)))})
+                   Next
+                   Assert.Equal({"down D5", "press 5 False", "down A", "press a True"}, raised)
+               End Sub)
     End Sub
 
     <Fact>

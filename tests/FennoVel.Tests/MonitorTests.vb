@@ -53,6 +53,40 @@ Public Class MonitorTests
     End Sub
 
     <Fact>
+    Public Sub RunOptionsStartAtTheConfiguredLogRate()
+        Config.Instance.Application.Log.LogRate = 5
+        _p.Run(Sub()
+                   Using options As New FrmRunOptions
+                       Assert.Equal(5, options.GetDatalogRate())
+                       options.CbLogRate.SelectedItem = "30"
+                       Assert.Equal(30, options.GetDatalogRate())
+                   End Using
+               End Sub)
+        Config.Instance.Application.Log.LogRate = 1
+    End Sub
+
+    ''' <summary>
+    ''' A run joined 5 minutes in: 20 to -40 at 2 °C/min takes 30 minutes, so the line starts at
+    ''' 10 and runs 25 more minutes.
+    ''' </summary>
+    <Fact>
+    Public Sub ARunJoinedLateIsDrawnFromWhereTheProfileIs()
+        Dim segments As New List(Of Recipe.Segments) From {
+            New Recipe.Segments With {.SegType = Recipe.Segments.SegmentType.FirstSeg, .TargetSP = 20},
+            New Recipe.Segments With {.SegType = Recipe.Segments.SegmentType.Temperature, .TargetSP = -40, .RampRate = 2},
+            New Recipe.Segments With {.SegType = Recipe.Segments.SegmentType.EndProgram}}
+        _p.Run(Sub()
+                   Dim graph As ProfileGraphControl = Monitor().ProfileGraphControl1
+                   graph.UpdateProfile(segments, TimeSpan.FromMinutes(5))
+                   Dim x0, y0, x1, y1 As Double
+                   graph.WaveformGraphProfile.Plots(0).GetDataPoint(0, x0, y0)
+                   graph.WaveformGraphProfile.Plots(0).GetDataPoint(1, x1, y1)
+                   Assert.Equal({10.0, -40.0}, {y0, y1})
+                   Assert.Equal(graph.ProfileLength(segments).TotalSeconds - 300, x1 - x0)
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub StartLogsTheRunAndStopSavesItAndOpensTheReport()
         Config.Instance.Application.Report.TSVLlogEnabled = True
         _p.Connected(True)

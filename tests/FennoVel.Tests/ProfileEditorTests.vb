@@ -223,8 +223,14 @@ Public Class ProfileEditorTests
         Assert.Equal("Profile 6", UnitProfileName(7))
         Assert.Equal(Described(saved), UnitSegments(7))
 
+        Dim device As Status.Device_t = Status.Instance.Device
+        Dim head As String = device.HeadProfile
+        device.HeadProfile = Nothing
+        Status.Instance.Device = device
         _p.Driver.FilePaths.Enqueue(bck)
         _p.Run(Sub() Editor().ButtonBackup.PerformClick())
+        device.HeadProfile = head
+        Status.Instance.Device = device
         Dim backup As New Recipe.AllPrograms
         Assert.True(Recipe.AllPrograms.LoadData(bck, backup))
         Dim untouched As List(Of String) = UnitSegments(4)
@@ -241,13 +247,16 @@ Public Class ProfileEditorTests
         Assert.Equal("Profile3", UnitProfileName(3))
         Assert.Equal(2, UnitSegments(3).Count)
         _p.Driver.FilePaths.Enqueue(bck)
-        _p.Driver.Handlers(GetType(FrmRestoreSelection)) = Sub(f)
-                                                               Dim boxes As CheckBox() = f.Controls.OfType(Of CheckBox).ToArray()
-                                                               For idx As Integer = 0 To boxes.Length - 1
-                                                                   boxes(idx).Checked = idx = 1 OrElse idx = 2
-                                                               Next
-                                                               f.Controls.OfType(Of Button).First(Function(b) b.Text = "Restore").PerformClick()
-                                                           End Sub
+        Dim restoreOnly As Action(Of Integer()) = Sub(chosen)
+                                                      _p.Driver.Handlers(GetType(FrmRestoreSelection)) = Sub(f)
+                                                                                                             Dim boxes As CheckBox() = f.Controls.OfType(Of CheckBox).ToArray()
+                                                                                                             For idx As Integer = 0 To boxes.Length - 1
+                                                                                                                 boxes(idx).Checked = chosen.Contains(idx)
+                                                                                                             Next
+                                                                                                             f.Controls.OfType(Of Button).First(Function(b) b.Text = "Restore").PerformClick()
+                                                                                                         End Sub
+                                                  End Sub
+        restoreOnly({1, 2})
         _p.Run(Sub() Editor().ButtonRestore.PerformClick())
         For Each number As Integer In {2, 3}
             Assert.Equal(backup.Program(number - 1).Profile.Name, UnitProfileName(number))
@@ -255,6 +264,17 @@ Public Class ProfileEditorTests
         Next
         Assert.NotEqual("Not chosen", UnitProfileName(4))
         Assert.Equal(untouched, UnitSegments(4))
+
+        ' A program longer than the unit holds fails to restore, and status polling goes on.
+        For idx As Integer = 1 To 25
+            backup.Program(1).Segments.Insert(1, New Recipe.Segments With {.SegType = Recipe.Segments.SegmentType.Temperature, .TargetSP = 10, .RampRate = 1})
+        Next
+        Recipe.AllPrograms.SaveData(bck, backup)
+        _p.Driver.FilePaths.Enqueue(bck)
+        restoreOnly({1})
+        _p.Run(Sub() Editor().ButtonRestore.PerformClick())
+        Assert.Contains("Update Segment Error: Profile 2, Segment 26", _p.Driver.Messages)
+        Assert.False(Serial.Instance.PauseStatusInfo)
 
         _p.Run(Sub() Editor().ButtonFactorRestore.PerformClick())
         Dim factory As New Recipe.AllPrograms

@@ -136,6 +136,36 @@ Public Class ReportTests
         Assert.Equal({"60", "19", "19", "1", "0", "50", "1"}, lines(3).Split(CChar(vbTab)))
     End Sub
 
+    ''' <summary>
+    ''' A PDF into a folder that cannot exist, and a header image into a template folder that
+    ''' cannot exist (both under a file): each is told to the user and nothing is kept.
+    ''' </summary>
+    <Fact>
+    Public Sub FilesThatCannotBeWrittenAreReportedAndNotKept()
+        Dim blocker As String = Path.Combine(_p.Home, "blocker.bmp")
+        File.WriteAllText(blocker, "")
+        Dim templates As String = Config.Instance.Application.Report.TemplateDir
+        Config.Instance.Application.Report.TemplateDir = blocker & "/"
+        _p.Driver.Messages.Clear()
+        _p.Driver.FilePaths.Enqueue(blocker)
+        Dim kept As String = Nothing
+        _p.Run(Sub()
+                   Dim r As UC_Report = Report()
+                   r.ShowReport(Run(4))
+                   r.SavePdf(Path.Combine(blocker, "run.pdf"))
+                   _p.Form.BtnReportDesign.PerformClick()
+                   Dim area As UC_TemplateSetup = _p.Form.PanelMain.Controls(0).Controls.OfType(Of UC_TemplateSetup).Last()
+                   area.RbLogo.Checked = True
+                   area.BtnClick.PerformClick()
+                   kept = Config.Instance.Application.ReportTemplate.Area.ImageFilename
+               End Sub)
+        Config.Instance.Application.Report.TemplateDir = templates
+        Assert.Equal(2, _p.Driver.Messages.Count)
+        Assert.StartsWith("Unable to write " & Path.Combine(blocker, "run.pdf"), _p.Driver.Messages(0))
+        Assert.StartsWith("Unable to copy the image", _p.Driver.Messages(1))
+        Assert.NotEqual("blocker.bmp", kept)
+    End Sub
+
     Private Shared Function Tool(ByVal name As String, ByVal args As String) As String
         Dim info As New ProcessStartInfo(name, args) With {.UseShellExecute = False, .RedirectStandardOutput = True}
         Using p As Process = Process.Start(info)
