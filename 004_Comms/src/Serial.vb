@@ -721,18 +721,20 @@ Public Class Serial
             If posData.Type = EurothermConfigData.DataType.Float32IEE Then
                 ' The high word first. Each word goes as the Short that WriteDevice sends, taken
                 ' from BitConverter's little-endian bytes, so no bit of either word is lost.
+                Dim bytes As Byte() = BitConverter.GetBytes(CLng(valueToWrite))
                 Dim value As Object = New Short(1) {}
-                value(0) = BitConverter.ToInt16(BitConverter.GetBytes(CLng(valueToWrite)), 2)
-                value(1) = BitConverter.ToInt16(BitConverter.GetBytes(CLng(valueToWrite)), 0)
+                value(0) = BitConverter.ToInt16(bytes, 2)
+                value(1) = BitConverter.ToInt16(bytes, 0)
                 WriteDevice(posData.Address, 2, value)
             ElseIf posData.Type = EurothermConfigData.DataType.Float32 Then
                 Dim byteData As Integer
                 byteData = Utilities.IEEFloat.Convert(CDec(valueToWrite))
 
+                Dim bytes As Byte() = BitConverter.GetBytes(byteData)
                 Dim value As Object = New Short(1) {}
 
-                value(0) = BitConverter.ToInt16(BitConverter.GetBytes(byteData), 2)
-                value(1) = BitConverter.ToInt16(BitConverter.GetBytes(byteData), 0)
+                value(0) = BitConverter.ToInt16(bytes, 2)
+                value(1) = BitConverter.ToInt16(bytes, 0)
 
                 WriteDevice(posData.Address, 2, value)
             ElseIf posData.Type = EurothermConfigData.DataType.Int16 Then
