@@ -54,7 +54,7 @@ Public Class FileControl
             End Using
             Return True
         Catch ex As Exception
-            cEventLog.Write(caller & path & ": " & ex.Message, 1, EventLogEntryType.Warning)
+            cEventLog.Write(caller & path & ": " & ex.Message, cEventLog.EventID.General, EventLogEntryType.Warning)
             Return False
         End Try
     End Function
@@ -72,7 +72,7 @@ Public Class FileControl
             End Using
             Return True
         Catch ex As Exception
-            cEventLog.Write(caller & path & ": " & ex.Message, 1, EventLogEntryType.Warning)
+            cEventLog.Write(caller & path & ": " & ex.Message, cEventLog.EventID.General, EventLogEntryType.Warning)
             Return False
         End Try
     End Function
@@ -116,7 +116,7 @@ Public Class FileControl
                                    InheritanceFlags.ContainerInherit Or InheritanceFlags.ObjectInherit, PropagationFlags.None, controlType))
             Directory.SetAccessControl(path, security)
         Catch ex As Exception
-            cEventLog.Write("AddFolderSecurity " & path & ": " & ex.Message, 1, EventLogEntryType.Warning)
+            cEventLog.Write("AddFolderSecurity " & path & ": " & ex.Message, cEventLog.EventID.General, EventLogEntryType.Warning)
         End Try
     End Sub
 
@@ -126,7 +126,7 @@ Public Class FileControl
             security.AddAccessRule(New FileSystemAccessRule(UsersSid(), rights, controlType))
             File.SetAccessControl(path, security)
         Catch ex As Exception
-            cEventLog.Write("AddFileSecurity " & path & ": " & ex.Message, 1, EventLogEntryType.Warning)
+            cEventLog.Write("AddFileSecurity " & path & ": " & ex.Message, cEventLog.EventID.General, EventLogEntryType.Warning)
         End Try
     End Sub
 

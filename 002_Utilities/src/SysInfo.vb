@@ -32,7 +32,6 @@ Public Class SysInfo
         Processor
         MotherBoard
         HardDrive
-        Disks = HardDrive
     End Enum
 
     Public Sub Read(GetInfo As GetInfo)

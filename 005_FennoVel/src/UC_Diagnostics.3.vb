@@ -188,7 +188,7 @@ Partial Class UC_Diagnostics
 
     Private Sub ReadDiskSpace()
         ' get the latest system information
-        SysInfo.Read(SysInfo.GetInfo.Disks)
+        SysInfo.Read(SysInfo.GetInfo.HardDrive)
 
         ' Treats Remain as bytes and reports only the first entry of HDList. For example,
         ' 53687091200 / 1073741824 shows as "50.00GB".

@@ -20,7 +20,7 @@ Public Class SysInfoTests
         Assert.Equal(1, info.MBList.Count)
         Assert.Empty(info.ProcList)
 
-        info.Read(SysInfo.GetInfo.Disks)
+        info.Read(SysInfo.GetInfo.HardDrive)
         Assert.NotEmpty(info.HDList)
         Assert.True(CLng(info.HDList(0).Size) >= CLng(info.HDList(0).Remain))
         Assert.True(CLng(info.HDList(0).Remain) > 0)
