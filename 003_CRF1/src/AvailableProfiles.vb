@@ -27,7 +27,7 @@ Public Class AvailableProfiles
                 End If
             Next
         Catch ex As Exception
-            Utilities.cEventLog.Write("AvailableProfiles " & path & ": " & ex.Message, 1, EventLogEntryType.Warning)
+            Utilities.cEventLog.Write("AvailableProfiles " & path & ": " & ex.Message, Utilities.cEventLog.EventID.General, EventLogEntryType.Warning)
         End Try
     End Sub
 

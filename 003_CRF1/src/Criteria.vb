@@ -7,14 +7,14 @@ Imports Utilities
 ''' </summary>
 Public Class Criteria
     Private Sub New()
-        Dim data As String
+        Dim path As String
 
         _testData = New TestCriteria
 
         ' AppFolder is joined with no separator, so it must end with a separator for the path to
         ' reach the Resources folder.
-        data = String.Format("{0}{1}", DefaultPaths.AppFolder(), "Resources/Criteria.xml")
-        FileControl.LoadDataXml(data, _testData)
+        path = String.Format("{0}{1}", DefaultPaths.AppFolder(), "Resources/Criteria.xml")
+        FileControl.LoadDataXml(path, _testData)
     End Sub
 
     Public Shared ReadOnly Property Instance() As Criteria
@@ -109,17 +109,17 @@ Public Class Criteria
 
             For Each model As TestModel In _testData.Model
                 Dim found As Boolean = False
-                For Each appmodel2 As Integer In model.AppModel
-                    If appmodel2 = appModel Then
+                For Each modelNumber As Integer In model.AppModel
+                    If modelNumber = appModel Then
                         found = True
                     End If
                 Next
                 If found Then
                     For Each profile As TestProfile In model.Profile
                         If profile.ID = programID Then
-                            For Each segment1 As TestSegment In profile.Segment
-                                If segment1.ID = segmentNumber Then
-                                    segment = segment1
+                            For Each candidate As TestSegment In profile.Segment
+                                If candidate.ID = segmentNumber Then
+                                    segment = candidate
                                     Return True
                                 End If
                             Next
@@ -163,14 +163,14 @@ End Class
     ''' <summary>
     ''' Starts as an empty list, so a file with no TestModel elements gives nothing to search.
     ''' </summary>
-    Private _textModel As New List(Of TestModel)
+    Private _testModel As New List(Of TestModel)
 
     <XmlElement("TestModel")> Public Property Model() As List(Of TestModel)
         Get
-            Return _textModel
+            Return _testModel
         End Get
         Set(value As List(Of TestModel))
-            _textModel = value
+            _testModel = value
         End Set
     End Property
 End Class

@@ -10,7 +10,7 @@ Public Class DefaultEurothermConfig
     ''' leaves each firmware version in the list twice. ConfigList must not be Nothing; the
     ''' EurothermConfigList constructor ensures this unless the setter has replaced it.
     ''' </summary>
-    Public Sub Create(EurothermConfig As EurothermConfigList)
+    Public Sub Create(addresses As EurothermConfigList)
         ' A bound of 5 gives six slots, but only slots 0 to 2 are created and added below.
         Dim eConfig(5) As EurothermConfig
         eConfig(0) = New EurothermConfig
@@ -77,9 +77,9 @@ Public Class DefaultEurothermConfig
         eConfig(2).ReadyToStart = New EurothermConfigData(4902, EurothermConfigData.DataType.FLOAT, 1, Nothing, Nothing)
 
         ' List order follows the array order, so index 0 of ConfigList is the 2.81 map.
-        EurothermConfig.ConfigList.Add(eConfig(0))
-        EurothermConfig.ConfigList.Add(eConfig(1))
-        EurothermConfig.ConfigList.Add(eConfig(2))
+        addresses.ConfigList.Add(eConfig(0))
+        addresses.ConfigList.Add(eConfig(1))
+        addresses.ConfigList.Add(eConfig(2))
 
     End Sub
 End Class

@@ -6,14 +6,14 @@ Imports System.Xml.Serialization
 Public Class DefaultRange
 
     ''' <summary>
-    ''' Sets PartNo to 0 and Issue to "A". It then appends to Criteria.RangeModel without clearing
+    ''' Sets PartNo to 0 and Issue to "A". It then appends to ranges.RangeModel without clearing
     ''' it, so a second call adds ten more models. The HeadN objects must already exist; the
     ''' RangeCriteria field initializers provide them.
     ''' </summary>
-    Public Sub Create(ByVal Criteria As RangeCriteria)
+    Public Sub Create(ByVal ranges As RangeCriteria)
 
-        Criteria.PartNo = 0
-        Criteria.Issue = "A"
+        ranges.PartNo = 0
+        ranges.Issue = "A"
 
         ' A bound of 9 gives ten slots, one per holder index.
         Dim range(9) As aTemperatureRange
@@ -78,27 +78,27 @@ Public Class DefaultRange
 
         ' Each HeadN shares its number with the ApplicableModel value N added below. Only this
         ' numbering ties a display name to a range model.
-        Criteria.Head0.Text = "CBS Straw"
-        Criteria.Head0.Version = Nothing
-        Criteria.Head1.Text = "IMV Straw"
-        Criteria.Head1.Version = Nothing
-        Criteria.Head2.Text = "Cryovial (0.5ml)"
-        Criteria.Head2.Version = Nothing
-        Criteria.Head3.Text = "Flat"
-        Criteria.Head3.Version = Nothing
+        ranges.Head0.Text = "CBS Straw"
+        ranges.Head0.Version = Nothing
+        ranges.Head1.Text = "IMV Straw"
+        ranges.Head1.Version = Nothing
+        ranges.Head2.Text = "Cryovial (0.5ml)"
+        ranges.Head2.Version = Nothing
+        ranges.Head3.Text = "Flat"
+        ranges.Head3.Version = Nothing
         ' Index 4 still gets a full range model, like every other index.
-        Criteria.Head4.Text = "[UNUSED]"
-        Criteria.Head4.Version = Nothing
-        Criteria.Head5.Text = "Matrix Tube (SLAS Microplate)"
-        Criteria.Head5.Version = Nothing
-        Criteria.Head6.Text = "Cryovial (1.0ml)"
-        Criteria.Head6.Version = Nothing
-        Criteria.Head7.Text = "CBS Combined"
-        Criteria.Head7.Version = Nothing
-        Criteria.Head8.Text = "IMV Combined"
-        Criteria.Head8.Version = Nothing
-        Criteria.Head9.Text = "Variable"
-        Criteria.Head9.Version = Nothing
+        ranges.Head4.Text = "[UNUSED]"
+        ranges.Head4.Version = Nothing
+        ranges.Head5.Text = "Matrix Tube (SLAS Microplate)"
+        ranges.Head5.Version = Nothing
+        ranges.Head6.Text = "Cryovial (1.0ml)"
+        ranges.Head6.Version = Nothing
+        ranges.Head7.Text = "CBS Combined"
+        ranges.Head7.Version = Nothing
+        ranges.Head8.Text = "IMV Combined"
+        ranges.Head8.Version = Nothing
+        ranges.Head9.Text = "Variable"
+        ranges.Head9.Version = Nothing
 
         ' Temperature limits are -90 to 25 for every holder.
         range(0).Max = 25
@@ -131,7 +131,7 @@ Public Class DefaultRange
 
         ' Models are added in holder order. RangeModel(i) describes holder i only if the list was
         ' empty before this call.
-        Criteria.RangeModel.Add(rangeV(0))
+        ranges.RangeModel.Add(rangeV(0))
 
 
         range(1).Max = 25
@@ -156,7 +156,7 @@ Public Class DefaultRange
         rangeV(1).RateRange.Add(rateRange(11))
         rangeV(1).CRFTValues = databaseVal(1)
 
-        Criteria.RangeModel.Add(rangeV(1))
+        ranges.RangeModel.Add(rangeV(1))
 
         range(2).Max = 25
         range(2).Min = -90
@@ -180,7 +180,7 @@ Public Class DefaultRange
         rangeV(2).RateRange.Add(rateRange(12))
         rangeV(2).CRFTValues = databaseVal(2)
 
-        Criteria.RangeModel.Add(rangeV(2))
+        ranges.RangeModel.Add(rangeV(2))
 
         range(3).Max = 25
         range(3).Min = -90
@@ -204,7 +204,7 @@ Public Class DefaultRange
         rangeV(3).RateRange.Add(rateRange(13))
         rangeV(3).CRFTValues = databaseVal(3)
 
-        Criteria.RangeModel.Add(rangeV(3))
+        ranges.RangeModel.Add(rangeV(3))
 
         range(4).Max = 25
         range(4).Min = -90
@@ -228,7 +228,7 @@ Public Class DefaultRange
         rangeV(4).RateRange.Add(rateRange(14))
         rangeV(4).CRFTValues = databaseVal(4)
 
-        Criteria.RangeModel.Add(rangeV(4))
+        ranges.RangeModel.Add(rangeV(4))
 
         range(5).Max = 25
         range(5).Min = -90
@@ -252,7 +252,7 @@ Public Class DefaultRange
         rangeV(5).RateRange.Add(rateRange(15))
         rangeV(5).CRFTValues = databaseVal(5)
 
-        Criteria.RangeModel.Add(rangeV(5))
+        ranges.RangeModel.Add(rangeV(5))
 
         range(6).Max = 25
         range(6).Min = -90
@@ -276,7 +276,7 @@ Public Class DefaultRange
         rangeV(6).RateRange.Add(rateRange(16))
         rangeV(6).CRFTValues = databaseVal(6)
 
-        Criteria.RangeModel.Add(rangeV(6))
+        ranges.RangeModel.Add(rangeV(6))
 
         range(7).Max = 25
         range(7).Min = -90
@@ -300,7 +300,7 @@ Public Class DefaultRange
         rangeV(7).RateRange.Add(rateRange(17))
         rangeV(7).CRFTValues = databaseVal(7)
 
-        Criteria.RangeModel.Add(rangeV(7))
+        ranges.RangeModel.Add(rangeV(7))
 
         range(8).Max = 25
         range(8).Min = -90
@@ -324,7 +324,7 @@ Public Class DefaultRange
         rangeV(8).RateRange.Add(rateRange(18))
         rangeV(8).CRFTValues = databaseVal(8)
 
-        Criteria.RangeModel.Add(rangeV(8))
+        ranges.RangeModel.Add(rangeV(8))
 
         range(9).Max = 25
         range(9).Min = -90
@@ -349,7 +349,7 @@ Public Class DefaultRange
         rangeV(9).CRFTValues = databaseVal(9)
 
 
-        Criteria.RangeModel.Add(rangeV(9))
+        ranges.RangeModel.Add(rangeV(9))
 
     End Sub
 End Class

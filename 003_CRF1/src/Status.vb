@@ -283,9 +283,9 @@ Public Class Status
         End Set
     End Property
 
-    '    /// <summary>
-    '    /// Set all of the device information to empty strings
-    '    /// </summary>
+    ''' <summary>
+    ''' Set all of the device information to empty strings
+    ''' </summary>
     Public Sub ClearDeviceInfo()
         _Device.CloneFilePartNo = String.Empty
         _Device.CloneFilePartIssue = String.Empty
@@ -306,10 +306,10 @@ Public Class Status
         ' The candidate profile is in place while RangeExists is read. If that is False, the
         ' previous profile is restored and False returned, so a failed call leaves HeadProfile as
         ' it was.
-        Dim _prev As String = _Device.HeadProfile
+        Dim previous As String = _Device.HeadProfile
         _Device.HeadProfile = Type
         If Not Config.Instance.RangeExists Then
-            _Device.HeadProfile = _prev
+            _Device.HeadProfile = previous
             Return False
         End If
         Return True
