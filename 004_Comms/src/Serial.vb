@@ -235,12 +235,12 @@ Public Class Serial
     End Sub
 
     Public Delegate Sub ConnStatusDelegate(ByVal sender As Object, ByVal connected As Boolean)
-    Public Delegate Sub FastDateUpdatedDelegate()
+    Public Delegate Sub FastDataUpdatedDelegate()
     Public Delegate Sub NavButtonsLockDelegate(ByVal sender As Object, ByVal lock As Boolean)
 
     Public Event _connStatus As ConnStatusDelegate
     Public Event NavButtonsLock As NavButtonsLockDelegate
-    Public Event _fastDateUpdated As FastDateUpdatedDelegate
+    Public Event _fastDataUpdated As FastDataUpdatedDelegate
     ''' <summary>
     ''' The interval of 50 here is replaced by 1000 in the constructor. The timer is started and
     ''' stopped only through UpdateConnStatus.
@@ -360,7 +360,7 @@ Public Class Serial
 
     ''' <summary>
     ''' Timer handler for the checksummed-command device. System.Timers.Timer raises Elapsed on
-    ''' a thread-pool thread, so handlers of NavButtonsLock and _fastDateUpdated run off the UI
+    ''' a thread-pool thread, so handlers of NavButtonsLock and _fastDataUpdated run off the UI
     ''' thread. Polls only after Open has set _connectionRequired and PauseStatusInfo has been
     ''' cleared.
     ''' </summary>
@@ -416,10 +416,10 @@ Public Class Serial
                 ' The previous state is captured before it is overwritten, so only a change
                 ' raises NavButtonsLock: state 0 unlocks and any other state locks. After
                 ' Close sets -1, the first successful poll always counts as a change.
-                Dim tmpdbl As Integer = CDbl(Status.Instance.ProgramStatus)
+                Dim previousStatus As Integer = Status.Instance.ProgramStatus
                 Status.Instance.ProgramStatus = CType(bytCurrentState, Status.Status_enum)
 
-                If tmpdbl <> Status.Instance.ProgramStatus Then
+                If previousStatus <> Status.Instance.ProgramStatus Then
                     If Status.Instance.ProgramStatus = 0 Then
                         RaiseEvent NavButtonsLock(Me, False)
                     Else
@@ -430,7 +430,7 @@ Public Class Serial
 
                 ' ReadyToStart follows the state byte, not the ready-light bit that MeterFendelia
                 ' decodes.
-                Status.Instance.ReadyToStart = CBool(IIf(Status.Instance.ProgramStatus = Status.Status_enum.Ready, True, False)) 'New way is more reliable
+                Status.Instance.ReadyToStart = (Status.Instance.ProgramStatus = Status.Status_enum.Ready) 'New way is more reliable
 
                 'Note: In the earlier inplementation, the code was reading 'bytCurrentSegment', but was comparing
                 '					  it to "Status.Instance.CurrentSegment" (yes, same vars). For our purposes, there is no
@@ -442,7 +442,7 @@ Public Class Serial
 
                     ' Reached on every successful poll, since tmpdbl2 is built from
                     ' bytCurrentSegment itself.
-                    RaiseEvent _fastDateUpdated()
+                    RaiseEvent _fastDataUpdated()
                 Else
                     Status.Instance.CurrentSegment = tmpdbl2
                 End If
@@ -491,7 +491,7 @@ Public Class Serial
                     ' The comparison runs before the new value is stored, so the event fires
                     ' only while the segment is unchanged.
                     If segment = Status.Instance.CurrentSegment Then 'Just need to update the current date
-                        RaiseEvent _fastDateUpdated()
+                        RaiseEvent _fastDataUpdated()
                     End If
                     Status.Instance.CurrentSegment = segment
 
@@ -519,10 +519,10 @@ Public Class Serial
                     Status.Instance.CurrentProgramID = GetData(Config.Instance.CommsAddrs.CurrentProgramID)
 
                 Case UpdateListSlow.ProgramStatus
-                    Dim tmpdbl As Integer = CDbl(Status.Instance.ProgramStatus)
+                    Dim previousStatus As Integer = Status.Instance.ProgramStatus
                     Status.Instance.ProgramStatus = GetData(Config.Instance.CommsAddrs.ProgramStatus)
 
-                    If tmpdbl <> Status.Instance.ProgramStatus Then
+                    If previousStatus <> Status.Instance.ProgramStatus Then
                         If Status.Instance.ProgramStatus = 0 Then
                             RaiseEvent NavButtonsLock(Me, False)
                         Else
@@ -561,7 +561,6 @@ Public Class Serial
     ''' </summary>
     Private Function GetData(ByVal posData As EurothermConfigData) As Double
         Dim result As Double = 0
-        Dim byteData() As Byte
         Dim resultInt As Int32
 
         If _connectionRequired Then
@@ -810,7 +809,7 @@ Public Class Serial
 
     Public Sub GetDeviceInfo(ByRef device As Status.Device_t)
         Dim data(5) As UShort
-        Dim headIFitted As Integer
+        Dim headFitted As Integer
 
         Try
             If device.IsCRF1 = True Then
@@ -831,8 +830,8 @@ Public Class Serial
                                                                 data(2), data(3), data(4))
                 device.UnitType = "CRF-" & data(0).ToString
 
-                If Int32.TryParse(data(1).ToString, headIFitted) = True Then
-                    device.HeadFitted = String.Format("{0:00}", headIFitted)
+                If Int32.TryParse(data(1).ToString, headFitted) = True Then
+                    device.HeadFitted = String.Format("{0:00}", headFitted)
                 Else
                     device.HeadFitted = data(1).ToString
                 End If
@@ -1871,7 +1870,7 @@ Public Class Serial
         End Select
         DecodeError = DecodeError & " (Error:" & response(1).ToString & ")"
 
-        Call Utilities.cEventLog.Write(DecodeError, 1, EventLogEntryType.Error)
+        Call Utilities.cEventLog.Write(DecodeError, Utilities.cEventLog.EventID.General, EventLogEntryType.Error)
 
         Return DecodeError
 
@@ -1907,11 +1906,11 @@ Public Class Serial
     End Function
 
     '-------------------------------------------------------
-    'GetCFRTInfo
+    'GetCRFTInfo
     '-------------------------------------------------------
     'Returns an error string when theres an error
     'Returns "" when all is good
-    Public Function GetCFRTInfo(ByRef device As Status.Device_t) As String
+    Public Function GetCRFTInfo(ByRef device As Status.Device_t) As String
         ' Returns "" on success, otherwise the first error text. Thrown exceptions come back
         ' carrying only their message.
         Dim response() As Byte
@@ -2154,7 +2153,6 @@ Public Class Serial
         ' then an XOR byte and the low byte of the sum, both taken over everything before
         ' them. Frame holds 257 bytes, so Cmd may be at most 252 bytes long.
         Dim Frame(256) As Byte
-        Dim FrameLen As Integer
         Dim result As String = ""
         Dim CheckSumAdd As UInteger = 0
         Dim CheckSumXOR As Byte = 0

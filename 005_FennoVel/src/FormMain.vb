@@ -419,9 +419,9 @@ Public Class FormMain
             UpdateCloneFileStatusPanel()
             UpdateDeviceInfoPanel()
 
-            ' A non-empty string from GetCFRTInfo means the device did not answer as expected.
+            ' A non-empty string from GetCRFTInfo means the device did not answer as expected.
             ' Only an empty string continues the connect.
-            If (Serial.Instance.GetCFRTInfo(Status.Instance.Device)) <> "" Then
+            If (Serial.Instance.GetCRFTInfo(Status.Instance.Device)) <> "" Then
                 MessageBox.Show("Unable to connect to device, Please ensure that the device is connected to " + Config.Instance.Application.Comms.Port, "Comms Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 cEventLog.Write("Unable to connect to device, Please ensure that the device is connected to " + Config.Instance.Application.Comms.Port, 1, EventLogEntryType.Warning)
                 Serial.Instance.Close()

@@ -31,7 +31,7 @@ Public Class CommandTests
     <Fact>
     Public Sub IdentifyFillsTheDeviceRecord()
         Dim device As Status.Device_t = Status.Instance.Device
-        Assert.Equal("", Serial.Instance.GetCFRTInfo(device))
+        Assert.Equal("", Serial.Instance.GetCRFTInfo(device))
         Assert.Equal("CZ-", device.UnitType)
         Assert.Equal("2.70.1", device.FirmwareVersion)
         Assert.Equal("201531", device.SerialNumberPrefix)
