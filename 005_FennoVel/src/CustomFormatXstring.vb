@@ -7,10 +7,9 @@ Public Class customFormatStringZeroStart
     Public Overrides Function FormatDouble(value As Double) As String
         ' Only the Hours part is printed, so whole days are dropped: 90000 s (25 h) shows as
         ' 01:00:00. FromSeconds throws on NaN or values out of TimeSpan range.
-        Dim time As TimeSpan = TimeSpan.FromSeconds(CType(value, Double))
-        Dim ui_result As String = String.Format("{0:00}:{1:00}:{2:00}", _
+        Dim time As TimeSpan = TimeSpan.FromSeconds(value)
+        Return String.Format("{0:00}:{1:00}:{2:00}", _
                                                 time.Hours, time.Minutes, time.Seconds)
-        Return ui_result
     End Function
 
 End Class
@@ -64,13 +63,12 @@ Public Class customFormatStringCurrentTime
     End Sub
 
     Public Overrides Function FormatDouble(value As Double) As String
-        Dim time As TimeSpan = TimeSpan.FromSeconds(CType(value, Double))
+        Dim time As TimeSpan = TimeSpan.FromSeconds(value)
         ' Only the clock part is shown, so labels wrap past midnight: start 23:59:00 plus 120
         ' s shows 00:01:00.
         Dim newTime As DateTime = Me._startTime.Add(time)
-        Dim ui_result As String = String.Format("{0:00}:{1:00}:{2:00}", _
+        Return String.Format("{0:00}:{1:00}:{2:00}", _
                                                 newTime.Hour, newTime.Minute, newTime.Second)
-        Return ui_result
     End Function
 
     Public Function GetStartTime() As Date
@@ -85,7 +83,7 @@ Public Class customFormatStringYaxis
     Public Overrides Function FormatDouble(value As Double) As String
 
         ' Rounds to two decimals, e.g. 3.14159 gives "3.14".
-        Dim x As String = String.Format("{0:0.00}", CType(value, Double))
+        Dim x As String = String.Format("{0:0.00}", value)
 
         Return x.Replace(".", DecimalFactorSeperator())
 

@@ -55,7 +55,7 @@ Public Class EventLog
                 File.AppendAllText(DefaultPaths.DefaultEventsPath & FileName, line & Environment.NewLine)
             End SyncLock
         Catch ex As Exception
-            Utilities.cEventLog.Write("EventLog: " & ex.Message, 1, EventLogEntryType.Warning)
+            Utilities.cEventLog.Write("EventLog: " & ex.Message, Utilities.cEventLog.EventID.General, EventLogEntryType.Warning)
         End Try
         RaiseEvent _updateEventLogGUIPDF(ev, line)
     End Sub

@@ -74,7 +74,7 @@ Public Class FormMain
                 LblProfile.Text = AllPrograms.Instance.Program(indx).Profile.Name
             End If
         Catch ex As Exception
-            cEventLog.Write("ShowReportPanel:-" & ex.Message, 1, EventLogEntryType.Warning)
+            cEventLog.Write("ShowReportPanel:-" & ex.Message, cEventLog.EventID.General, EventLogEntryType.Warning)
         End Try
     End Sub
 
@@ -92,7 +92,7 @@ Public Class FormMain
                 BtnReport.PerformClick()
             End If
         Catch ex As Exception
-            cEventLog.Write("ShowReportPanel:-" & ex.Message, 1, EventLogEntryType.Warning)
+            cEventLog.Write("ShowReportPanel:-" & ex.Message, cEventLog.EventID.General, EventLogEntryType.Warning)
         End Try
     End Sub
     ''' <summary>
@@ -128,7 +128,7 @@ Public Class FormMain
                 End Select
             End If
         Catch ex As Exception
-            cEventLog.Write("LockNavigationButtons:-" & ex.Message, 1, EventLogEntryType.Warning)
+            cEventLog.Write("LockNavigationButtons:-" & ex.Message, cEventLog.EventID.General, EventLogEntryType.Warning)
         End Try
     End Sub
 
@@ -190,18 +190,18 @@ Public Class FormMain
             Try
                 ' Each Read*Config returns False when it had to write a default file, so these
                 ' warnings also appear on a first run.
-                If Not ReadAppConfig() Then cEventLog.Write(msgFailedToReadApp, 1, EventLogEntryType.Warning)
-                If Not ReadAddressConfig() Then cEventLog.Write(msgFailedToReadAddrs, 1, EventLogEntryType.Warning)
-                If Not ReadRangeConfig() Then cEventLog.Write(msgFailedToReadRange, 1, EventLogEntryType.Warning)
+                If Not ReadAppConfig() Then cEventLog.Write(msgFailedToReadApp, cEventLog.EventID.General, EventLogEntryType.Warning)
+                If Not ReadAddressConfig() Then cEventLog.Write(msgFailedToReadAddrs, cEventLog.EventID.General, EventLogEntryType.Warning)
+                If Not ReadRangeConfig() Then cEventLog.Write(msgFailedToReadRange, cEventLog.EventID.General, EventLogEntryType.Warning)
                 ' Returns False when the configured default variant does not fit the loaded range
                 ' file. That is why ReadRangeConfig must run first.
                 If Not Status.Instance.DefaultDeviceType(Config.Instance.Application.Profile.DefaultVariant) Then
                     MessageBox.Show("The default device type is not compatable with the current range file", "Error", MessageBoxButtons.OK, MessageBoxIcon.Hand)
-                    cEventLog.Write("The default device type is not compatable with the current range file", 1, EventLogEntryType.Warning)
+                    cEventLog.Write("The default device type is not compatable with the current range file", cEventLog.EventID.General, EventLogEntryType.Warning)
                 End If
                 If Not Serial.Instance.PortAvailiable Then
                     MessageBox.Show(msgNoComsPresent, "Error - Comms", MessageBoxButtons.OK, MessageBoxIcon.Hand)
-                    cEventLog.Write(msgNoComsPresent, 1, EventLogEntryType.Warning)
+                    cEventLog.Write(msgNoComsPresent, cEventLog.EventID.General, EventLogEntryType.Warning)
                     BtnConnect.Enabled = False
                 End If
 
@@ -245,7 +245,7 @@ Public Class FormMain
 
                     If Not foundCRFT Then
                         MessageBox.Show("A CRFT was not located on any commport", "Error - Comms", MessageBoxButtons.OK, MessageBoxIcon.Hand)
-                        cEventLog.Write(msgNoComsPresent, 1, EventLogEntryType.Warning)
+                        cEventLog.Write(msgNoComsPresent, cEventLog.EventID.General, EventLogEntryType.Warning)
                         BtnConnect.Enabled = False
                     End If
                 End If
@@ -315,7 +315,7 @@ Public Class FormMain
             UpdateCommsStatusPanel()
         Else
             MessageBox.Show(msgAppRunning, "Unable to start", MessageBoxButtons.OK, MessageBoxIcon.Information)
-            cEventLog.Write(msgAppRunning, 1, EventLogEntryType.Warning)
+            cEventLog.Write(msgAppRunning, cEventLog.EventID.General, EventLogEntryType.Warning)
             End
         End If
     End Sub
@@ -423,7 +423,7 @@ Public Class FormMain
             ' Only an empty string continues the connect.
             If (Serial.Instance.GetCRFTInfo(Status.Instance.Device)) <> "" Then
                 MessageBox.Show("Unable to connect to device, Please ensure that the device is connected to " + Config.Instance.Application.Comms.Port, "Comms Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                cEventLog.Write("Unable to connect to device, Please ensure that the device is connected to " + Config.Instance.Application.Comms.Port, 1, EventLogEntryType.Warning)
+                cEventLog.Write("Unable to connect to device, Please ensure that the device is connected to " + Config.Instance.Application.Comms.Port, cEventLog.EventID.General, EventLogEntryType.Warning)
                 Serial.Instance.Close()
                 Exit Sub
             End If
@@ -448,7 +448,7 @@ Public Class FormMain
 
         Else
             MessageBox.Show("Unable to connect to device, Please ensure that the device is connected to " + Config.Instance.Application.Comms.Port, "Comms Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            cEventLog.Write("Unable to connect to device, Please ensure that the device is connected to " + Config.Instance.Application.Comms.Port, 1, EventLogEntryType.Warning)
+            cEventLog.Write("Unable to connect to device, Please ensure that the device is connected to " + Config.Instance.Application.Comms.Port, cEventLog.EventID.General, EventLogEntryType.Warning)
         End If
 
     End Sub
@@ -482,7 +482,7 @@ Public Class FormMain
             If Status.Instance.Device.IsCRF1 Then
                 If Not Config.Instance.RangeExists Then
                     MessageBox.Show("Incompatablility - Range file not compatable with Device", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                    cEventLog.Write("Incompatablility - Range file not compatable with Device", 1, EventLogEntryType.Warning)
+                    cEventLog.Write("Incompatablility - Range file not compatable with Device", cEventLog.EventID.General, EventLogEntryType.Warning)
                     Serial.Instance.Close()
                     Exit Sub
                 End If
@@ -499,7 +499,7 @@ Public Class FormMain
 
         Else
             MessageBox.Show("Unable to connect to device, Please ensure that the device is connected to " + Config.Instance.Application.Comms.Port, "Comms Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            cEventLog.Write("Unable to connect to device, Please ensure that the device is connected to " + Config.Instance.Application.Comms.Port, 1, EventLogEntryType.Warning)
+            cEventLog.Write("Unable to connect to device, Please ensure that the device is connected to " + Config.Instance.Application.Comms.Port, cEventLog.EventID.General, EventLogEntryType.Warning)
         End If
     End Sub
 
@@ -508,7 +508,7 @@ Public Class FormMain
             UCMonitor.LabelWaitingForPlateTemp.Visible = False
         Else
             MessageBox.Show("Unable to close comms port", "Comms Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            cEventLog.Write("Unable to close comms port", 1, EventLogEntryType.Warning)
+            cEventLog.Write("Unable to close comms port", cEventLog.EventID.General, EventLogEntryType.Warning)
         End If
     End Sub
 
@@ -568,7 +568,7 @@ Public Class FormMain
             ' Any failure while connecting or disconnecting closes the port, so the form never
             ' stays half connected.
             MessageBox.Show("Unable to connect to device, Please ensure that the device is connected to " + Config.Instance.Application.Comms.Port, "Comms Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            cEventLog.Write(ex.Message, 1, EventLogEntryType.Warning)
+            cEventLog.Write(ex.Message, cEventLog.EventID.General, EventLogEntryType.Warning)
             Serial.Instance.Close()
         End Try
 

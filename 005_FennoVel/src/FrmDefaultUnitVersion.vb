@@ -27,7 +27,7 @@ Public Class FrmDefaultUnitVersion
             Me.Close()
         Else
             MessageBox.Show("Default unit variant is not compatable with the current range file", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            Utilities.cEventLog.Write("Default unit variant is not compatable with the current range file", 1, EventLogEntryType.Warning)
+            Utilities.cEventLog.Write("Default unit variant is not compatable with the current range file", Utilities.cEventLog.EventID.General, EventLogEntryType.Warning)
         End If
 
     End Sub

@@ -44,7 +44,7 @@ Public Class Frmlogin
         Dim account As Users = UserAccounts.Find(TextBoxID.Text, TextBoxPassword.Text)
         If account Is Nothing Then
             MessageBox.Show("The user ID or password is not correct", "Login", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            Utilities.cEventLog.Write("Failed login for " & TextBoxID.Text, 1, EventLogEntryType.Warning)
+            Utilities.cEventLog.Write("Failed login for " & TextBoxID.Text, Utilities.cEventLog.EventID.General, EventLogEntryType.Warning)
             TextBoxPassword.Clear()
             TextBoxPassword.Focus()
             Exit Sub

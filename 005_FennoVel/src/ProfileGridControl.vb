@@ -209,7 +209,7 @@ Public Class ProfileGridControl
         End If
         If msg <> "" Then
             MessageBox.Show(msg, "Segment Update Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            Utilities.cEventLog.Write("Segment " & (idx + 1).ToString() & ": " & msg, 1, EventLogEntryType.Warning)
+            Utilities.cEventLog.Write("Segment " & (idx + 1).ToString() & ": " & msg, Utilities.cEventLog.EventID.General, EventLogEntryType.Warning)
             Return False
         End If
         Return True

@@ -33,12 +33,12 @@ Partial Public Class UC_Diagnostics
                 For Each b In TXData
                     ' Hex gives no leading zero, so PadLeft keeps every byte two digits wide, for
                     ' example 10 shows as "0A".
-                    hexValue.Append(Hex(b).ToString().PadLeft(2, "0"c))
+                    hexValue.Append(Hex(b).PadLeft(2, "0"c))
                     hexValue.Append(" ")
                 Next
                 TextBoxResponseHex.Text = hexValue.ToString
 
-                TextBoxResponseDec.Text = ByteArrayToString.Convert(TXData).ToString
+                TextBoxResponseDec.Text = ByteArrayToString.Convert(TXData)
 
             Case Else
                 MsgBox(display, MsgBoxStyle.OkOnly, "Error")
@@ -68,12 +68,12 @@ Partial Public Class UC_Diagnostics
                 ' Display reponse
                 Dim hexValue As New Text.StringBuilder(TXData.Length * 2)
                 For Each b In TXData
-                    hexValue.Append(Hex(b).ToString().PadLeft(2, "0"c))
+                    hexValue.Append(Hex(b).PadLeft(2, "0"c))
                     hexValue.Append(" ")
                 Next
                 TextBoxResponseHex.Text = hexValue.ToString
 
-                TextBoxResponseDec.Text = ByteArrayToString.Convert(TXData).ToString
+                TextBoxResponseDec.Text = ByteArrayToString.Convert(TXData)
 
             Case Else
                 MsgBox(display, MsgBoxStyle.OkOnly, "Error")
@@ -124,7 +124,7 @@ Partial Public Class UC_Diagnostics
 
                 Dim hexValue As New Text.StringBuilder(TXData.Length * 2)
                 For Each b In TXData
-                    hexValue.Append(Hex(b).ToString().PadLeft(2, "0"c))
+                    hexValue.Append(Hex(b).PadLeft(2, "0"c))
                     hexValue.Append(" ")
                 Next
                 TextBoxResponseHex.Text = hexValue.ToString
@@ -262,12 +262,12 @@ Partial Public Class UC_Diagnostics
 
                 Dim hexValue As New Text.StringBuilder(TXData.Length * 2)
                 For Each b In TXData
-                    hexValue.Append(Hex(b).ToString().PadLeft(2, "0"c))
+                    hexValue.Append(Hex(b).PadLeft(2, "0"c))
                     hexValue.Append(" ")
                 Next
                 TextBoxResponseHex.Text = hexValue.ToString
 
-                TextBoxResponseDec.Text = ByteArrayToString.Convert(TXData).ToString
+                TextBoxResponseDec.Text = ByteArrayToString.Convert(TXData)
 
             Case Else
                 ' Get error in to text
@@ -359,12 +359,12 @@ Partial Public Class UC_Diagnostics
                 ' Display reponse
                 Dim hexValue As New Text.StringBuilder(TXData.Length * 2)
                 For Each b In TXData
-                    hexValue.Append(Hex(b).ToString().PadLeft(2, "0"c))
+                    hexValue.Append(Hex(b).PadLeft(2, "0"c))
                     hexValue.Append(" ")
                 Next
                 TextBoxResponseHex.Text = hexValue.ToString
 
-                TextBoxResponseDec.Text = ByteArrayToString.Convert(TXData).ToString
+                TextBoxResponseDec.Text = ByteArrayToString.Convert(TXData)
 
             Case Else
                 MsgBox(display, MsgBoxStyle.OkOnly, "Error")
@@ -501,12 +501,12 @@ Partial Public Class UC_Diagnostics
                 ' All success
                 Dim hexValue As New Text.StringBuilder(TXData.Length * 2)
                 For Each b In TXData
-                    hexValue.Append(Hex(b).ToString().PadLeft(2, "0"c))
+                    hexValue.Append(Hex(b).PadLeft(2, "0"c))
                     hexValue.Append(" ")
                 Next
                 TextBoxResponseHex.Text = hexValue.ToString
 
-                TextBoxResponseDec.Text = ByteArrayToString.Convert(TXData).ToString
+                TextBoxResponseDec.Text = ByteArrayToString.Convert(TXData)
 
             Case Else
                 MsgBox(display, MsgBoxStyle.OkOnly, "Error")

@@ -12,7 +12,6 @@ Partial Public Class UC_Diagnostics
     Inherits System.Windows.Forms.UserControl
 
     Public WithEvents SysInfo As Utilities.SysInfo = New Utilities.SysInfo
-    Public Event _ReconnectCRF1 As ReconnectCRF1Delegate
 
     Public Sub New()
         ' This call is required by the designer.
@@ -129,7 +128,7 @@ Partial Public Class UC_Diagnostics
             End If
         Catch ex As Exception
             MessageBox.Show("Read Error - " & ex.Message, caption:="Read Data", buttons:=MessageBoxButtons.OK, icon:=MessageBoxIcon.Error)
-            Utilities.cEventLog.Write("Read Error - " & ex.Message, 1, EventLogEntryType.Warning)
+            Utilities.cEventLog.Write("Read Error - " & ex.Message, Utilities.cEventLog.EventID.General, EventLogEntryType.Warning)
         End Try
 
     End Sub
@@ -154,7 +153,7 @@ Partial Public Class UC_Diagnostics
                             ' The box number in the message is 1-based, which is the Tag plus one.
                             Dim Msg As String = String.Format("Invalid data entry in box {0}. Unable to write data", reg + 1)
                             MessageBox.Show(text:=Msg, caption:="Invalid Data", buttons:=MessageBoxButtons.OK)
-                            Utilities.cEventLog.Write(Msg, 1, EventLogEntryType.Warning)
+                            Utilities.cEventLog.Write(Msg, Utilities.cEventLog.EventID.General, EventLogEntryType.Warning)
                             ' Leaving here means that one bad box stops the whole block from being
                             ' written.
                             Exit Sub
@@ -177,7 +176,7 @@ Partial Public Class UC_Diagnostics
 
             Catch ex As Exception
                 MessageBox.Show("Write Error - " & ex.Message, caption:="Write Data", buttons:=MessageBoxButtons.OK, icon:=MessageBoxIcon.Error)
-                Utilities.cEventLog.Write("Write Error - " & ex.Message, 1, EventLogEntryType.Warning)
+                Utilities.cEventLog.Write("Write Error - " & ex.Message, Utilities.cEventLog.EventID.General, EventLogEntryType.Warning)
             End Try
 
         End If

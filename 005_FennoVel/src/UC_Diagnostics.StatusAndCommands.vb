@@ -340,12 +340,12 @@ Partial Class UC_Diagnostics
                 ' Hex gives uppercase digits without leading zeros, so PadLeft makes every byte
                 ' two characters, e.g. 10 becomes "0A". Each byte takes three characters with the
                 ' space, so the builder grows past its initial capacity.
-                sb.Append(Hex(b).ToString().PadLeft(2, "0"c))
+                sb.Append(Hex(b).PadLeft(2, "0"c))
                 sb.Append(" ")
             Next
 
             TextBoxResponseHex.Text = sb.ToString()
-            TextBoxResponseDec.Text = Utilities.ByteArrayToString.Convert(rx).ToString()
+            TextBoxResponseDec.Text = Utilities.ByteArrayToString.Convert(rx)
         End If
     End Sub
 
@@ -369,7 +369,7 @@ Partial Class UC_Diagnostics
             Dim sb As StringBuilder = New StringBuilder(rx.Length * 2)
 
             For Each b As Byte In rx
-                sb.Append(Hex(b).ToString().PadLeft(2, "0"c))
+                sb.Append(Hex(b).PadLeft(2, "0"c))
                 sb.Append(" ")
             Next
 
@@ -389,7 +389,6 @@ Partial Class UC_Diagnostics
     Private Sub ButtonCopyProfile_Click(sender As Object, e As EventArgs) Handles ButtonCopyProfile.Click
 
         Dim rx() As Byte = New Byte(256) {}
-        Dim tx() As Byte = New Byte(256) {}
 
         ' Stops here, before CopyProfileFendelia is sent.
         If TextBoxProfileName.TextLength < 1 Then
@@ -404,12 +403,12 @@ Partial Class UC_Diagnostics
             Dim sb As StringBuilder = New StringBuilder(rx.Length * 2)
 
             For Each b As Byte In rx
-                sb.Append(Hex(b).ToString().PadLeft(2, "0"c))
+                sb.Append(Hex(b).PadLeft(2, "0"c))
                 sb.Append(" ")
             Next
 
             TextBoxResponseHex.Text = sb.ToString()
-            TextBoxResponseDec.Text = Utilities.ByteArrayToString.Convert(rx).ToString()
+            TextBoxResponseDec.Text = Utilities.ByteArrayToString.Convert(rx)
         End If
 
     End Sub
@@ -419,7 +418,6 @@ Partial Class UC_Diagnostics
     Private Sub ButtonSetState_Click(sender As Object, e As EventArgs) Handles ButtonSetState.Click
 
         Dim rx() As Byte = New Byte(256) {}
-        Dim tx() As Byte = New Byte(256) {}
 
         Dim result As String = Serial.Instance.SetStateFendelia(NumericUpDownState.Value, rx)
         If result <> "" Then
@@ -429,12 +427,12 @@ Partial Class UC_Diagnostics
             Dim sb As StringBuilder = New StringBuilder(rx.Length * 2)
 
             For Each b As Byte In rx
-                sb.Append(Hex(b).ToString().PadLeft(2, "0"c))
+                sb.Append(Hex(b).PadLeft(2, "0"c))
                 sb.Append(" ")
             Next
 
             TextBoxResponseHex.Text = sb.ToString()
-            TextBoxResponseDec.Text = Utilities.ByteArrayToString.Convert(rx).ToString()
+            TextBoxResponseDec.Text = Utilities.ByteArrayToString.Convert(rx)
         End If
 
     End Sub
@@ -444,7 +442,6 @@ Partial Class UC_Diagnostics
     Private Sub ButtonSetData_Click(sender As Object, e As EventArgs) Handles ButtonSetData.Click
 
         Dim rx() As Byte = New Byte(256) {}
-        Dim tx() As Byte = New Byte(256) {}
 
         ' The text is read in the current culture. Non-numeric text is refused here, before
         ' SetDataFendelia is called.
@@ -463,12 +460,12 @@ Partial Class UC_Diagnostics
             Dim sb As StringBuilder = New StringBuilder(rx.Length * 2)
 
             For Each b As Byte In rx
-                sb.Append(Hex(b).ToString().PadLeft(2, "0"c))
+                sb.Append(Hex(b).PadLeft(2, "0"c))
                 sb.Append(" ")
             Next
 
             TextBoxResponseHex.Text = sb.ToString()
-            TextBoxResponseDec.Text = Utilities.ByteArrayToString.Convert(rx).ToString()
+            TextBoxResponseDec.Text = Utilities.ByteArrayToString.Convert(rx)
         End If
 
     End Sub
@@ -478,7 +475,6 @@ Partial Class UC_Diagnostics
     Private Sub ButtonGetData_Click(sender As Object, e As EventArgs) Handles ButtonGetData.Click
 
         Dim rx() As Byte = New Byte(256) {}
-        Dim tx() As Byte = New Byte(256) {}
 
         Dim slope As Single
         Dim offset As Single
@@ -493,12 +489,12 @@ Partial Class UC_Diagnostics
                 Dim sb As StringBuilder = New StringBuilder(rx.Length * 2)
 
                 For Each b As Byte In rx
-                    sb.Append(Hex(b).ToString().PadLeft(2, "0"c))
+                    sb.Append(Hex(b).PadLeft(2, "0"c))
                     sb.Append(" ")
                 Next
 
                 TextBoxResponseHex.Text = sb.ToString()
-                TextBoxResponseDec.Text = Utilities.ByteArrayToString.Convert(rx).ToString()
+                TextBoxResponseDec.Text = Utilities.ByteArrayToString.Convert(rx)
 
             Case Else
                 MsgBox(result, vbOKOnly, "Error")
@@ -512,7 +508,6 @@ Partial Class UC_Diagnostics
     Private Sub ButtonSetHardware_Click(sender As Object, e As EventArgs) Handles ButtonSetHardware.Click
 
         Dim rx() As Byte = New Byte(256) {}
-        Dim tx() As Byte = New Byte(10) {}
 
         Dim result As String = Serial.Instance.SetHardwareFendelia(NumericUpDownHead.Value, TextBoxIDText.Text, rx)
         If result <> "" Then
@@ -522,12 +517,12 @@ Partial Class UC_Diagnostics
             Dim sb As StringBuilder = New StringBuilder(rx.Length * 2)
 
             For Each b As Byte In rx
-                sb.Append(Hex(b).ToString().PadLeft(2, "0"c))
+                sb.Append(Hex(b).PadLeft(2, "0"c))
                 sb.Append(" ")
             Next
 
             TextBoxResponseHex.Text = sb.ToString()
-            TextBoxResponseDec.Text = Utilities.ByteArrayToString.Convert(rx).ToString()
+            TextBoxResponseDec.Text = Utilities.ByteArrayToString.Convert(rx)
         End If
 
     End Sub
@@ -537,7 +532,6 @@ Partial Class UC_Diagnostics
     Private Sub ButtonGetHardware_Click(sender As Object, e As EventArgs) Handles ButtonGetHardware.Click
 
         Dim rx() As Byte = New Byte(256) {}
-        Dim tx() As Byte = New Byte(10) {}
 
         Dim result As String = Serial.Instance.GetHardwareFendelia(NumericUpDownHead.Value, TextBoxIDText.Text, rx)
         Select Case result
@@ -545,12 +539,12 @@ Partial Class UC_Diagnostics
                 Dim sb As StringBuilder = New StringBuilder(rx.Length * 2)
 
                 For Each b As Byte In rx
-                    sb.Append(Hex(b).ToString().PadLeft(2, "0"c))
+                    sb.Append(Hex(b).PadLeft(2, "0"c))
                     sb.Append(" ")
                 Next
 
                 TextBoxResponseHex.Text = sb.ToString()
-                TextBoxResponseDec.Text = Utilities.ByteArrayToString.Convert(rx).ToString()
+                TextBoxResponseDec.Text = Utilities.ByteArrayToString.Convert(rx)
 
             Case Else
                 MsgBox(result, vbOKOnly, "Error")
@@ -564,7 +558,6 @@ Partial Class UC_Diagnostics
     Private Sub ButtonSetSegment_Click(sender As Object, e As EventArgs) Handles ButtonSetSegment.Click
 
         Dim rx() As Byte = New Byte(256) {}
-        Dim tx() As Byte = New Byte(256) {}
 
         Dim result As String = Serial.Instance.SetSegmentFendelia(NumericUpDownSegNo.Value, ComboBoxSegType.SelectedIndex, NumericUpDownParam.Value, NumericUpDownSetPoint.Value, ComboBoxUserIO.SelectedIndex, rx)
         If result <> "" Then
@@ -574,12 +567,12 @@ Partial Class UC_Diagnostics
             Dim sb As StringBuilder = New StringBuilder(rx.Length * 2)
 
             For Each b As Byte In rx
-                sb.Append(Hex(b).ToString().PadLeft(2, "0"c))
+                sb.Append(Hex(b).PadLeft(2, "0"c))
                 sb.Append(" ")
             Next
 
             TextBoxResponseHex.Text = sb.ToString()
-            TextBoxResponseDec.Text = Utilities.ByteArrayToString.Convert(rx).ToString()
+            TextBoxResponseDec.Text = Utilities.ByteArrayToString.Convert(rx)
         End If
 
     End Sub
@@ -589,7 +582,6 @@ Partial Class UC_Diagnostics
     Private Sub ButtonGetSegment_Click(sender As Object, e As EventArgs) Handles ButtonGetSegment.Click
 
         Dim rx() As Byte = New Byte(256) {}
-        Dim tx() As Byte = New Byte(256) {}
 
         Dim segmentType As Integer
         Dim param As Double
@@ -609,12 +601,12 @@ Partial Class UC_Diagnostics
                 Dim sb As StringBuilder = New StringBuilder(rx.Length * 2)
 
                 For Each b As Byte In rx
-                    sb.Append(Hex(b).ToString().PadLeft(2, "0"c))
+                    sb.Append(Hex(b).PadLeft(2, "0"c))
                     sb.Append(" ")
                 Next
 
                 TextBoxResponseHex.Text = sb.ToString()
-                TextBoxResponseDec.Text = Utilities.ByteArrayToString.Convert(rx).ToString()
+                TextBoxResponseDec.Text = Utilities.ByteArrayToString.Convert(rx)
 
             Case Else
                 MsgBox(result, vbOKOnly, "Error")
@@ -628,7 +620,6 @@ Partial Class UC_Diagnostics
     Private Sub ButtonSaveSetup_Click(sender As Object, e As EventArgs) Handles ButtonSaveSetup.Click
 
         Dim rx() As Byte = New Byte(256) {}
-        Dim tx() As Byte = New Byte(256) {}
         If TextBoxProfileName.TextLength < 1 Then
             MsgBox("The profile name has to be at least one letter!", vbOKOnly + MsgBoxStyle.Exclamation, "Error")
         End If
@@ -640,12 +631,12 @@ Partial Class UC_Diagnostics
             Dim sb As StringBuilder = New StringBuilder(rx.Length * 2)
 
             For Each b As Byte In rx
-                sb.Append(Hex(b).ToString().PadLeft(2, "0"c))
+                sb.Append(Hex(b).PadLeft(2, "0"c))
                 sb.Append(" ")
             Next
 
             TextBoxResponseHex.Text = sb.ToString()
-            TextBoxResponseDec.Text = Utilities.ByteArrayToString.Convert(rx).ToString()
+            TextBoxResponseDec.Text = Utilities.ByteArrayToString.Convert(rx)
         End If
 
     End Sub
@@ -655,7 +646,6 @@ Partial Class UC_Diagnostics
     Private Sub ButtonSetProfile_Click(sender As Object, e As EventArgs) Handles ButtonSetProfile.Click
 
         Dim rx() As Byte = New Byte(256) {}
-        Dim tx() As Byte = New Byte(256) {}
         If TextBoxProfileProfileName.TextLength < 1 Then
             MsgBox("The profile name has to be at least one letter!", vbOKOnly + MsgBoxStyle.Exclamation, "Error")
             Exit Sub
@@ -668,12 +658,12 @@ Partial Class UC_Diagnostics
             Dim sb As StringBuilder = New StringBuilder(rx.Length * 2)
 
             For Each b As Byte In rx
-                sb.Append(Hex(b).ToString().PadLeft(2, "0"c))
+                sb.Append(Hex(b).PadLeft(2, "0"c))
                 sb.Append(" ")
             Next
 
             TextBoxResponseHex.Text = sb.ToString()
-            TextBoxResponseDec.Text = Utilities.ByteArrayToString.Convert(rx).ToString()
+            TextBoxResponseDec.Text = Utilities.ByteArrayToString.Convert(rx)
         End If
 
     End Sub

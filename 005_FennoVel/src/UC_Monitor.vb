@@ -202,7 +202,7 @@ Public Class UC_Monitor
         If msg = "" Then msg = Serial.Instance.SetStateFendelia(Status.Status_enum.Start, response)
         If msg <> "" Then
             MessageBox.Show(msg, "Start", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            Utilities.cEventLog.Write("Start " & SelectedProgram.Profile.Name & ": " & msg, 1, EventLogEntryType.Warning)
+            Utilities.cEventLog.Write("Start " & SelectedProgram.Profile.Name & ": " & msg, Utilities.cEventLog.EventID.General, EventLogEntryType.Warning)
             Exit Sub
         End If
         Status.Instance.ProgramStatus = Status.Status_enum.StartSampling

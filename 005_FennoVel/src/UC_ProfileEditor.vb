@@ -469,7 +469,7 @@ Public Class UC_ProfileEditor
             Else
                 ' The head code is added to the title so it shows which lookup failed.
                 MessageBox.Show("Unable to locate the factory restore file: " + backupFilename, "Restore Error " + CRF1.Status.Instance.Device.HeadFitted, MessageBoxButtons.OK, MessageBoxIcon.Error)
-                cEventLog.Write("Unable to locate the factory restore file", 1, EventLogEntryType.Warning)
+                cEventLog.Write("Unable to locate the factory restore file", cEventLog.EventID.General, EventLogEntryType.Warning)
             End If
             Threading.Thread.Sleep(100)
             Comms.Serial.Instance.PauseStatusInfo = False
@@ -529,7 +529,7 @@ Public Class UC_ProfileEditor
                 EventLog.WriteEventLog(ev)
             Else
                 MessageBox.Show("Unable to load profile", "Load Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                cEventLog.Write("Unable to load profile", 1, EventLogEntryType.Warning)
+                cEventLog.Write("Unable to load profile", cEventLog.EventID.General, EventLogEntryType.Warning)
             End If
         End If
     End Sub
@@ -574,7 +574,7 @@ Public Class UC_ProfileEditor
                 EventLog.WriteEventLog(ev)
             Else
                 MessageBox.Show("Unable to save profile", "Save Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                cEventLog.Write("Unable to save profile", 1, EventLogEntryType.Warning)
+                cEventLog.Write("Unable to save profile", cEventLog.EventID.General, EventLogEntryType.Warning)
             End If
         End If
     End Sub
@@ -696,7 +696,7 @@ Public Class UC_ProfileEditor
         If (Recipe.AllPrograms.Instance.Program(_selectedProfile).Profile.UpdateFendelia(_selectedProfile, errMsg)) Then
             Dim lineError As String = "Update Profile Error: Profile " + (_selectedProfile + 1).ToString
             MessageBox.Show(errMsg, "Profile Update Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            cEventLog.Write(errMsg, 1, EventLogEntryType.Warning)
+            cEventLog.Write(errMsg, cEventLog.EventID.General, EventLogEntryType.Warning)
             Return False
         End If
 
@@ -733,7 +733,7 @@ Public Class UC_ProfileEditor
         If WorkingSegment.WriteFendelia(segIndex, errMsg) Then
             Dim lineError As String = "Update Segment Error: Profile " + (_selectedProfile + 1).ToString + ", Segment " + (segIndex + 1).ToString
             MessageBox.Show(lineError, "Segment Update Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            cEventLog.Write(lineError, 1, EventLogEntryType.Warning)
+            cEventLog.Write(lineError, cEventLog.EventID.General, EventLogEntryType.Warning)
             Return False
         Else
             SaveProfileEdit()
@@ -751,7 +751,7 @@ Public Class UC_ProfileEditor
         If WorkingSegment.Write(segIndex, errMsg) Then
             Dim lineError As String = "Update Segment Error: Profile " + (_selectedProfile + 1).ToString + ", Segment " + (segIndex + 1).ToString
             MessageBox.Show(lineError, "Segment Update Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            cEventLog.Write(lineError, 1, EventLogEntryType.Warning)
+            cEventLog.Write(lineError, cEventLog.EventID.General, EventLogEntryType.Warning)
             Return False
         End If
         System.Windows.Forms.Cursor.Current = Cursors.Default
@@ -867,7 +867,7 @@ Public Class UC_ProfileEditor
         End If
         _selectedProfile = CType(curSelProfile, Short)
         ProfileGridControl1.SelectProfile(_selectedProfile)
-        ProfileGridControl1.RefreshSingleSegment(0, CType(Recipe.AllPrograms.Instance.Program(curSelProfile).Segments(0), Recipe.Segments))
+        ProfileGridControl1.RefreshSingleSegment(0, Recipe.AllPrograms.Instance.Program(curSelProfile).Segments(0))
 
         ' Devices other than the CRF1 also receive the value at the StartTemperature comms
         ' address.
@@ -916,7 +916,7 @@ Public Class UC_ProfileEditor
         Next
         _selectedProfile = CType(curSelProfile, Short)
         ProfileGridControl1.SelectProfile(_selectedProfile)
-        ProfileGridControl1.RefreshSingleSegment(0, CType(Recipe.AllPrograms.Instance.Program(curSelProfile).Segments(0), Recipe.Segments))
+        ProfileGridControl1.RefreshSingleSegment(0, Recipe.AllPrograms.Instance.Program(curSelProfile).Segments(0))
     End Sub
 
 #Region "ComboBox"

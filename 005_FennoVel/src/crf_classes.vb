@@ -317,8 +317,7 @@ Public Class RunData
     Public Property FPSCStatus As Decimal
         'FPSCStatus
         Get
-            Dim IFPSCStatus As New Decimal(Me._FPSCStatus)
-            Return IFPSCStatus
+            Return New Decimal(Me._FPSCStatus)
         End Get
 
         Set(ByVal value As Decimal)
