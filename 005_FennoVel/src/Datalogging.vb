@@ -77,8 +77,8 @@ Public Class Datalogging
         End If
     End Sub
     Private Sub OnTimerEventMS(ByVal source As Object, ByVal e As Timers.ElapsedEventArgs)
-        Dim tds As Date = DateTime.Now
-        Dim ts = tds.Subtract(_timeStartLogging)
+        Dim now As Date = DateTime.Now
+        Dim ts = now.Subtract(_timeStartLogging)
 #If Not DEBUG Then
         ' In release builds a negative elapsed time, as after the clock is set back, skips the
         ' sample.

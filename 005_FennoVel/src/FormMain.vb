@@ -51,7 +51,7 @@ Public Class FormMain
     ''' Named mutex that keeps a second copy of the application from starting. The constructor takes
     ''' it and FormMain_Closed releases it, both on the UI thread as Mutex requires.
     ''' </summary>
-    Private m As Mutex = New Mutex(False, "CRFController")
+    Private instanceMutex As Mutex = New Mutex(False, "CRFController")
 #End Region
 #Region "FormMain Delegates"
 
@@ -171,7 +171,7 @@ Public Class FormMain
 
         ' Waits up to one second for another instance to release the mutex. If it doesn't, the
         ' application ends without building the form.
-        If m.WaitOne(1000, True) Then
+        If instanceMutex.WaitOne(1000, True) Then
             foundCRFT = False
 
             ' This call is required by the Windows Form Designer.
@@ -292,7 +292,7 @@ Public Class FormMain
             Catch ex As Exception
                 ' End stops the process at once, so FormMain_Closed does not run and no logout
                 ' event is written.
-                MsgBox(ex.Message & vbCr & vbCr & ex.StackTrace.ToString, MsgBoxStyle.Critical, "Critical Error")
+                MsgBox(ex.Message & vbCr & vbCr & ex.StackTrace, MsgBoxStyle.Critical, "Critical Error")
                 End
             End Try
 
@@ -355,7 +355,7 @@ Public Class FormMain
                 UC.Dispose()
             End If
         Next UC
-        m.ReleaseMutex()
+        instanceMutex.ReleaseMutex()
     End Sub
 
     Private Sub FormMain_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
@@ -531,7 +531,6 @@ Public Class FormMain
 
 #Region "Form Controls Events (Buttons)"
     Private Sub BtnConnect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnConnect.Click
-        Dim t As Decimal = CDec(Status.Instance.PlateTemperature)
         ' Upper bound 256 gives a 257-byte buffer.
         Dim buf(256) As Byte
 
@@ -554,8 +553,8 @@ Public Class FormMain
                         Dim profileLen As TimeSpan = UCProfileEditor.ProfileGraphControl1.ProfileLength(AllPrograms.Instance.Program(indx).Segments)
                         ' Elapsed time is the profile length minus the time remaining. For
                         ' example, a 2 h profile with 45 min remaining gives 1 h 15 min.
-                        Dim tsa As TimeSpan = profileLen.Subtract(Status.Instance.ProgramTimeRemaining)
-                        UCMonitor.SelectProfileUpdate(tsa)
+                        Dim elapsed As TimeSpan = profileLen.Subtract(Status.Instance.ProgramTimeRemaining)
+                        UCMonitor.SelectProfileUpdate(elapsed)
 
                     End If
                 End If
@@ -600,7 +599,7 @@ Public Class FormMain
 
     Private Sub BtnLogOut_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnLogOut.Click
         Dim evLog As EventLog
-        Dim istr As Frmlogin
+        Dim frmlog As Frmlogin
 
         evLog = New EventLog(Config.Instance.User.ID, EventLog.EventID.UserLoggedOut, Config.Instance.User.ID)
         EventLog.WriteEventLog(evLog)
@@ -614,11 +613,11 @@ Public Class FormMain
         ' for SystemAdmin.
         UCMonitor.DisplaySegTimeRemainFieldEvent(False)
 
-        istr = New Frmlogin()
+        frmlog = New Frmlogin()
         ' This login cannot end the application. The previous user's events are already logged
         ' out.
-        istr.ShowExitButton = False
-        istr.ShowDialog()
+        frmlog.ShowExitButton = False
+        frmlog.ShowDialog()
         UpdateUserStatusPanel()
         UCMonitor.UpdateProfileNameList()
         ' While a program runs, the report and editor buttons are hidden for the new user as well.

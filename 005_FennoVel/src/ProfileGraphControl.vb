@@ -493,7 +493,7 @@ Public Class ProfileGraphControl
         End If
     End Sub
 
-    Private Sub WaveformGraph2_MouseClick(sender As Object, e As MouseEventArgs) Handles WaveformGraphProfile.MouseClick
+    Private Sub WaveformGraphProfile_MouseClick(sender As Object, e As MouseEventArgs) Handles WaveformGraphProfile.MouseClick
         'right mouse zoom to original
         If WaveformGraphProfile.XAxes(0).Visible = True Then
             If e.Button = Windows.Forms.MouseButtons.Right Then

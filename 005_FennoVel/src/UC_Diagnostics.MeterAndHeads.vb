@@ -422,51 +422,51 @@ Partial Public Class UC_Diagnostics
         Next
 
         ' Display values
-        Dim f As aRangeModel
+        Dim range As aRangeModel
 
         ' now do it for all of the possible ranges - HEAD 0
-        f = GetRangeForHead(CRF1.Status.Instance.Device, 0)
+        range = GetRangeForHead(CRF1.Status.Instance.Device, 0)
         ' Each row is inserted at its head number, giving rows 0 to 9 in head order. The values
         ' are placed in column order, cooling Max before Min and heating Max before Min, so the
         ' grid columns must follow this order.
-        DataGridViewRangeHeads.Rows.Insert(0, 0, CRF1.Config.Instance.RangeList.Head0.Version, CRF1.Config.Instance.RangeList.Head0.Text, f.CRFTValues.X2Value, f.CRFTValues.XValue, f.CRFTValues.CValue, f.TemperatureRange.Min, f.TemperatureRange.Max, f.RateRange(RateRanges.Cooling).Max, f.RateRange(RateRanges.Cooling).Min, f.RateRange(RateRanges.Heating).Max, f.RateRange(RateRanges.Heating).Min)
+        DataGridViewRangeHeads.Rows.Insert(0, 0, CRF1.Config.Instance.RangeList.Head0.Version, CRF1.Config.Instance.RangeList.Head0.Text, range.CRFTValues.X2Value, range.CRFTValues.XValue, range.CRFTValues.CValue, range.TemperatureRange.Min, range.TemperatureRange.Max, range.RateRange(RateRanges.Cooling).Max, range.RateRange(RateRanges.Cooling).Min, range.RateRange(RateRanges.Heating).Max, range.RateRange(RateRanges.Heating).Min)
 
 
         ' now do it for all of the possible ranges - HEAD 
-        f = GetRangeForHead(CRF1.Status.Instance.Device, 1)
-        DataGridViewRangeHeads.Rows.Insert(1, 1, CRF1.Config.Instance.RangeList.Head1.Version, CRF1.Config.Instance.RangeList.Head1.Text, f.CRFTValues.X2Value, f.CRFTValues.XValue, f.CRFTValues.CValue, f.TemperatureRange.Min, f.TemperatureRange.Max, f.RateRange(RateRanges.Cooling).Max, f.RateRange(RateRanges.Cooling).Min, f.RateRange(RateRanges.Heating).Max, f.RateRange(RateRanges.Heating).Min)
+        range = GetRangeForHead(CRF1.Status.Instance.Device, 1)
+        DataGridViewRangeHeads.Rows.Insert(1, 1, CRF1.Config.Instance.RangeList.Head1.Version, CRF1.Config.Instance.RangeList.Head1.Text, range.CRFTValues.X2Value, range.CRFTValues.XValue, range.CRFTValues.CValue, range.TemperatureRange.Min, range.TemperatureRange.Max, range.RateRange(RateRanges.Cooling).Max, range.RateRange(RateRanges.Cooling).Min, range.RateRange(RateRanges.Heating).Max, range.RateRange(RateRanges.Heating).Min)
 
         ' now do it for all of the possible ranges - HEAD 
-        f = GetRangeForHead(CRF1.Status.Instance.Device, 2)
-        DataGridViewRangeHeads.Rows.Insert(2, 2, CRF1.Config.Instance.RangeList.Head2.Version, CRF1.Config.Instance.RangeList.Head2.Text, f.CRFTValues.X2Value, f.CRFTValues.XValue, f.CRFTValues.CValue, f.TemperatureRange.Min, f.TemperatureRange.Max, f.RateRange(RateRanges.Cooling).Max, f.RateRange(RateRanges.Cooling).Min, f.RateRange(RateRanges.Heating).Max, f.RateRange(RateRanges.Heating).Min)
+        range = GetRangeForHead(CRF1.Status.Instance.Device, 2)
+        DataGridViewRangeHeads.Rows.Insert(2, 2, CRF1.Config.Instance.RangeList.Head2.Version, CRF1.Config.Instance.RangeList.Head2.Text, range.CRFTValues.X2Value, range.CRFTValues.XValue, range.CRFTValues.CValue, range.TemperatureRange.Min, range.TemperatureRange.Max, range.RateRange(RateRanges.Cooling).Max, range.RateRange(RateRanges.Cooling).Min, range.RateRange(RateRanges.Heating).Max, range.RateRange(RateRanges.Heating).Min)
 
         ' now do it for all of the possible ranges - HEAD 
-        f = GetRangeForHead(CRF1.Status.Instance.Device, 3)
-        DataGridViewRangeHeads.Rows.Insert(3, 3, CRF1.Config.Instance.RangeList.Head3.Version, CRF1.Config.Instance.RangeList.Head3.Text, f.CRFTValues.X2Value, f.CRFTValues.XValue, f.CRFTValues.CValue, f.TemperatureRange.Min, f.TemperatureRange.Max, f.RateRange(RateRanges.Cooling).Max, f.RateRange(RateRanges.Cooling).Min, f.RateRange(RateRanges.Heating).Max, f.RateRange(RateRanges.Heating).Min)
+        range = GetRangeForHead(CRF1.Status.Instance.Device, 3)
+        DataGridViewRangeHeads.Rows.Insert(3, 3, CRF1.Config.Instance.RangeList.Head3.Version, CRF1.Config.Instance.RangeList.Head3.Text, range.CRFTValues.X2Value, range.CRFTValues.XValue, range.CRFTValues.CValue, range.TemperatureRange.Min, range.TemperatureRange.Max, range.RateRange(RateRanges.Cooling).Max, range.RateRange(RateRanges.Cooling).Min, range.RateRange(RateRanges.Heating).Max, range.RateRange(RateRanges.Heating).Min)
 
         ' now do it for all of the possible ranges - HEAD 
-        f = GetRangeForHead(CRF1.Status.Instance.Device, 4)
-        DataGridViewRangeHeads.Rows.Insert(4, 4, CRF1.Config.Instance.RangeList.Head4.Version, CRF1.Config.Instance.RangeList.Head4.Text, f.CRFTValues.X2Value, f.CRFTValues.XValue, f.CRFTValues.CValue, f.TemperatureRange.Min, f.TemperatureRange.Max, f.RateRange(RateRanges.Cooling).Max, f.RateRange(RateRanges.Cooling).Min, f.RateRange(RateRanges.Heating).Max, f.RateRange(RateRanges.Heating).Min)
+        range = GetRangeForHead(CRF1.Status.Instance.Device, 4)
+        DataGridViewRangeHeads.Rows.Insert(4, 4, CRF1.Config.Instance.RangeList.Head4.Version, CRF1.Config.Instance.RangeList.Head4.Text, range.CRFTValues.X2Value, range.CRFTValues.XValue, range.CRFTValues.CValue, range.TemperatureRange.Min, range.TemperatureRange.Max, range.RateRange(RateRanges.Cooling).Max, range.RateRange(RateRanges.Cooling).Min, range.RateRange(RateRanges.Heating).Max, range.RateRange(RateRanges.Heating).Min)
 
         ' now do it for all of the possible ranges - HEAD 
-        f = GetRangeForHead(CRF1.Status.Instance.Device, 5)
-        DataGridViewRangeHeads.Rows.Insert(5, 5, CRF1.Config.Instance.RangeList.Head5.Version, CRF1.Config.Instance.RangeList.Head5.Text, f.CRFTValues.X2Value, f.CRFTValues.XValue, f.CRFTValues.CValue, f.TemperatureRange.Min, f.TemperatureRange.Max, f.RateRange(RateRanges.Cooling).Max, f.RateRange(RateRanges.Cooling).Min, f.RateRange(RateRanges.Heating).Max, f.RateRange(RateRanges.Heating).Min)
+        range = GetRangeForHead(CRF1.Status.Instance.Device, 5)
+        DataGridViewRangeHeads.Rows.Insert(5, 5, CRF1.Config.Instance.RangeList.Head5.Version, CRF1.Config.Instance.RangeList.Head5.Text, range.CRFTValues.X2Value, range.CRFTValues.XValue, range.CRFTValues.CValue, range.TemperatureRange.Min, range.TemperatureRange.Max, range.RateRange(RateRanges.Cooling).Max, range.RateRange(RateRanges.Cooling).Min, range.RateRange(RateRanges.Heating).Max, range.RateRange(RateRanges.Heating).Min)
 
         ' now do it for all of the possible ranges - HEAD 
-        f = GetRangeForHead(CRF1.Status.Instance.Device, 6)
-        DataGridViewRangeHeads.Rows.Insert(6, 6, CRF1.Config.Instance.RangeList.Head6.Version, CRF1.Config.Instance.RangeList.Head6.Text, f.CRFTValues.X2Value, f.CRFTValues.XValue, f.CRFTValues.CValue, f.TemperatureRange.Min, f.TemperatureRange.Max, f.RateRange(RateRanges.Cooling).Max, f.RateRange(RateRanges.Cooling).Min, f.RateRange(RateRanges.Heating).Max, f.RateRange(RateRanges.Heating).Min)
+        range = GetRangeForHead(CRF1.Status.Instance.Device, 6)
+        DataGridViewRangeHeads.Rows.Insert(6, 6, CRF1.Config.Instance.RangeList.Head6.Version, CRF1.Config.Instance.RangeList.Head6.Text, range.CRFTValues.X2Value, range.CRFTValues.XValue, range.CRFTValues.CValue, range.TemperatureRange.Min, range.TemperatureRange.Max, range.RateRange(RateRanges.Cooling).Max, range.RateRange(RateRanges.Cooling).Min, range.RateRange(RateRanges.Heating).Max, range.RateRange(RateRanges.Heating).Min)
 
         ' now do it for all of the possible ranges - HEAD 
-        f = GetRangeForHead(CRF1.Status.Instance.Device, 7)
-        DataGridViewRangeHeads.Rows.Insert(7, 7, CRF1.Config.Instance.RangeList.Head7.Version, CRF1.Config.Instance.RangeList.Head7.Text, f.CRFTValues.X2Value, f.CRFTValues.XValue, f.CRFTValues.CValue, f.TemperatureRange.Min, f.TemperatureRange.Max, f.RateRange(RateRanges.Cooling).Max, f.RateRange(RateRanges.Cooling).Min, f.RateRange(RateRanges.Heating).Max, f.RateRange(RateRanges.Heating).Min)
+        range = GetRangeForHead(CRF1.Status.Instance.Device, 7)
+        DataGridViewRangeHeads.Rows.Insert(7, 7, CRF1.Config.Instance.RangeList.Head7.Version, CRF1.Config.Instance.RangeList.Head7.Text, range.CRFTValues.X2Value, range.CRFTValues.XValue, range.CRFTValues.CValue, range.TemperatureRange.Min, range.TemperatureRange.Max, range.RateRange(RateRanges.Cooling).Max, range.RateRange(RateRanges.Cooling).Min, range.RateRange(RateRanges.Heating).Max, range.RateRange(RateRanges.Heating).Min)
 
         ' now do it for all of the possible ranges - HEAD 
-        f = GetRangeForHead(CRF1.Status.Instance.Device, 8)
-        DataGridViewRangeHeads.Rows.Insert(8, 8, CRF1.Config.Instance.RangeList.Head8.Version, CRF1.Config.Instance.RangeList.Head8.Text, f.CRFTValues.X2Value, f.CRFTValues.XValue, f.CRFTValues.CValue, f.TemperatureRange.Min, f.TemperatureRange.Max, f.RateRange(RateRanges.Cooling).Max, f.RateRange(RateRanges.Cooling).Min, f.RateRange(RateRanges.Heating).Max, f.RateRange(RateRanges.Heating).Min)
+        range = GetRangeForHead(CRF1.Status.Instance.Device, 8)
+        DataGridViewRangeHeads.Rows.Insert(8, 8, CRF1.Config.Instance.RangeList.Head8.Version, CRF1.Config.Instance.RangeList.Head8.Text, range.CRFTValues.X2Value, range.CRFTValues.XValue, range.CRFTValues.CValue, range.TemperatureRange.Min, range.TemperatureRange.Max, range.RateRange(RateRanges.Cooling).Max, range.RateRange(RateRanges.Cooling).Min, range.RateRange(RateRanges.Heating).Max, range.RateRange(RateRanges.Heating).Min)
 
         ' now do it for all of the possible ranges - HEAD 
-        f = GetRangeForHead(CRF1.Status.Instance.Device, 9)
-        DataGridViewRangeHeads.Rows.Insert(9, 9, CRF1.Config.Instance.RangeList.Head9.Version, CRF1.Config.Instance.RangeList.Head9.Text, f.CRFTValues.X2Value, f.CRFTValues.XValue, f.CRFTValues.CValue, f.TemperatureRange.Min, f.TemperatureRange.Max, f.RateRange(RateRanges.Cooling).Max, f.RateRange(RateRanges.Cooling).Min, f.RateRange(RateRanges.Heating).Max, f.RateRange(RateRanges.Heating).Min)
+        range = GetRangeForHead(CRF1.Status.Instance.Device, 9)
+        DataGridViewRangeHeads.Rows.Insert(9, 9, CRF1.Config.Instance.RangeList.Head9.Version, CRF1.Config.Instance.RangeList.Head9.Text, range.CRFTValues.X2Value, range.CRFTValues.XValue, range.CRFTValues.CValue, range.TemperatureRange.Min, range.TemperatureRange.Max, range.RateRange(RateRanges.Cooling).Max, range.RateRange(RateRanges.Cooling).Min, range.RateRange(RateRanges.Heating).Max, range.RateRange(RateRanges.Heating).Min)
 
     End Sub
 

@@ -47,7 +47,7 @@ Partial Public Class UC_Diagnostics
         UpdateStatusPanel()
     End Sub
 
-    Private Sub BtnCopyToClipboard_Click(sender As Object, e As EventArgs) Handles BtnCopySysInfo.Click
+    Private Sub BtnCopySysInfo_Click(sender As Object, e As EventArgs) Handles BtnCopySysInfo.Click
         Clipboard.Clear()
         Clipboard.SetDataObject(TbSysInfo.Text)
     End Sub
