@@ -49,7 +49,7 @@ Public Class FrmLoadAllPrograms
         Dim Cmd As String = String.Empty
         Dim i, j As Integer
 
-        For i = 0 To 9
+        For i = 0 To CRF1.Status.Device_t.NumberOfPrograms - 1
             'set the progress bar to the current in loop
             UpdateProgressBar(i + 1)
 

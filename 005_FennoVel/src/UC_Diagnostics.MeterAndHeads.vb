@@ -313,7 +313,7 @@ Partial Public Class UC_Diagnostics
 
         ' Exactly ten programs, 0 to 9, are listed, so list index i is program i, and
         ' ButtonMeterSetProfile_Click sends i + 1.
-        For i = 0 To 9
+        For i = 0 To CRF1.Status.Device_t.NumberOfPrograms - 1
             ComboBoxMeterProfileToRun.Items.Add(Recipe.AllPrograms.Instance.Program(i).Profile.Name)
         Next
 

@@ -94,7 +94,7 @@ Public Class UC_ProfileEditor
             ' Does nothing while the port is closed, so visibility stays as it was. PanelButtons
             ' holds exactly ten buttons, so all become visible.
             If Comms.Serial.Instance.Port.IsOpen Then
-                If cnt < 10 Then
+                If cnt < CRF1.Status.Device_t.NumberOfPrograms Then
                     btn.Visible = True
                 Else
                     btn.Visible = False
@@ -336,7 +336,7 @@ Public Class UC_ProfileEditor
                     ' both write the selected index. The whole Program object from the file
                     ' replaces the current one. The first device write that fails ends the sub,
                     ' with status polling resumed.
-                    For idx As Integer = 0 To Status.Instance.Device.NumberOfPrograms - 1
+                    For idx As Integer = 0 To Status.Device_t.NumberOfPrograms - 1
                         If frm(idx) Then
                             _selectedProfile = idx
                             ProfileGridControl1.SelectProfile(_selectedProfile)
@@ -442,7 +442,7 @@ Public Class UC_ProfileEditor
                 ' Every program up to NumberOfPrograms is overwritten, with no selection dialog.
                 ' Device writes happen only while the port is open. Unlike Restore, start
                 ' temperatures are not rebroadcast.
-                For idx As Integer = 0 To Status.Instance.Device.NumberOfPrograms - 1
+                For idx As Integer = 0 To Status.Device_t.NumberOfPrograms - 1
                     _selectedProfile = idx
                     ProfileGridControl1.SelectProfile(_selectedProfile)
                     Recipe.AllPrograms.Instance.Program(_selectedProfile) = tempAllPrograms.Program(_selectedProfile)
@@ -664,7 +664,7 @@ Public Class UC_ProfileEditor
         ' Resets each program to a FirstSeg at 0 followed by a Terminate, with the platen heater
         ' cleared. This changes memory only and sends nothing to the device. The graph shows
         ' program 0 whatever is selected.
-        For idx As Integer = 0 To CRF1.Status.Instance.Device.NumberOfPrograms - 1
+        For idx As Integer = 0 To CRF1.Status.Device_t.NumberOfPrograms - 1
             Recipe.AllPrograms.Instance.Program(idx).Profile.Name = "Profile" + (idx + 1).ToString
             Recipe.AllPrograms.Instance.Program(idx).Segments().Clear()
             Dim seg As New Recipe.Segments
@@ -886,10 +886,10 @@ Public Class UC_ProfileEditor
         'check comm port is connected
         'u check to see if you can write to this profile
         Dim curSelProfile As Integer = _selectedProfile
-        ' Always covers indices 0 to 9, not NumberOfPrograms. Each pass sets _selectedProfile
+        ' Covers every program. Each pass sets _selectedProfile
         ' first because UpdateStartTempForProfile writes through it. The caller's selection is put
         ' back afterwards.
-        For idx As Integer = 0 To 9
+        For idx As Integer = 0 To CRF1.Status.Device_t.NumberOfPrograms - 1
             _selectedProfile = CType(idx, Short)
             If Comms.Serial.Instance.Port.IsOpen() Then
                 Select Case CRF1.AvailableProfiles.Instance.GetUsage(CRF1.Status.Instance.Device.CloneFilePartNo, CRF1.Status.Instance.Device.CloneFilePartIssue, idx)
