@@ -6,8 +6,8 @@
 # Without a DISPLAY the program runs under xvfb-run. Arguments go to the stand-in (--speed 60).
 set -euo pipefail
 root="$(cd "$(dirname "$0")" && pwd)"
-exe="$root/005_FennoVel/src/bin/Debug/net48/FennoVel.exe"
-[ -f "$exe" ] || dotnet build "$root/005_FennoVel/src/FennoVel.vbproj" >/dev/null
+exe="$root/FennoVel/src/bin/Debug/net48/FennoVel.exe"
+[ -f "$exe" ] || dotnet build "$root/FennoVel/src/FennoVel.vbproj" >/dev/null
 
 link="$(mktemp -u /tmp/crf-device-XXXXXX)"
 python3 "$root/stubs/CrfDevice/crf_device.py" --link "$link" "$@" >/dev/null &
