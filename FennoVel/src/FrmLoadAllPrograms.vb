@@ -97,7 +97,7 @@ Public Class FrmLoadAllPrograms
 
         ' The instrument numbers programs 1 to 10, while Program() is indexed 0 to 9.
         ' ProgressBar1.Maximum is 10 to match.
-        For i = 1 To 10
+        For i = 1 To CRF1.Status.Device_t.NumberOfPrograms
             'set the progress bar to the current in loop
             UpdateProgressBar(i)
 

@@ -68,7 +68,7 @@ Public Class FrmProfileOutputEditor
 
     End Sub
 
-    Private Sub ProfileButtonNecleate_Click(sender As Object, e As EventArgs) Handles ProfileButtonNucleateFlashing.Click, ProfileButtonNucleateOn.Click, ProfileButtonNecleateOff.Click
+    Private Sub ProfileButtonNucleate_Click(sender As Object, e As EventArgs) Handles ProfileButtonNucleateFlashing.Click, ProfileButtonNucleateOn.Click, ProfileButtonNecleateOff.Click
         Dim tag As Integer = ButtonClearTagReturn(sender)
         ' The On and Flashing bits are exclusive here, so choosing one always clears the other.
         If tag = OffTag Then

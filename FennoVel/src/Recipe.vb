@@ -394,7 +394,6 @@ Namespace Recipe
             CycleLightFlash
             CycleLightOn
             PlatenHeaterOn
-            PLATEN_HEATER = PlatenHeaterOn
         End Enum
 
         Private _value As Byte

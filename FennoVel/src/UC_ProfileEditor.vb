@@ -611,8 +611,8 @@ Public Class UC_ProfileEditor
         End If
 
         Recipe.AllPrograms.Instance.Program(idx).Profile.Name = "Profile" + (idx + 1).ToString
-        Recipe.AllPrograms.Instance.Program(idx).Segments(0).EventOuts.ClearValue(Recipe.EventOut.BitOffsets.PLATEN_HEATER)
-        Recipe.AllPrograms.Instance.Program(idx).Segments(1).EventOuts.ClearValue(Recipe.EventOut.BitOffsets.PLATEN_HEATER)
+        Recipe.AllPrograms.Instance.Program(idx).Segments(0).EventOuts.ClearValue(Recipe.EventOut.BitOffsets.PlatenHeaterOn)
+        Recipe.AllPrograms.Instance.Program(idx).Segments(1).EventOuts.ClearValue(Recipe.EventOut.BitOffsets.PlatenHeaterOn)
         ' Segments are sent before the profile header, and the header now carries the reset name
         ' "Profile" plus the one-based number.
         UpdateAllSegments()
@@ -670,7 +670,7 @@ Public Class UC_ProfileEditor
             Dim seg As New Recipe.Segments
             seg.SegType = Recipe.Segments.SegmentType.FirstSeg
             seg.TargetSP = 0
-            seg.EventOuts.ClearValue(Recipe.EventOut.BitOffsets.PLATEN_HEATER)
+            seg.EventOuts.ClearValue(Recipe.EventOut.BitOffsets.PlatenHeaterOn)
             Recipe.AllPrograms.Instance.Program(idx).Segments().Insert(0, seg)
             seg = New Recipe.Segments
             seg.SegType = Recipe.Segments.SegmentType.Terminate

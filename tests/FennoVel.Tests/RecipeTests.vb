@@ -23,7 +23,7 @@ Public Class RecipeTests
                         Recipe.Segments.SegmentType.PgmInstruction, Recipe.Segments.SegmentType.Loop, Recipe.Segments.SegmentType.Terminate}
                     Dim segment As New Recipe.Segments With {.SegType = type, .TargetSP = -10.5D + written.Count, .RampRate = 1.25D,
                                                              .Duration = TimeSpan.FromSeconds(90), .Alarm = written.Count Mod 2 = 1}
-                    segment.EventOuts.SetValue(Recipe.EventOut.BitOffsets.PLATEN_HEATER)
+                    segment.EventOuts.SetValue(Recipe.EventOut.BitOffsets.PlatenHeaterOn)
                     If type = Recipe.Segments.SegmentType.Loop Then segment.RampRate = 2 * 256 + 1
                     written.Add(segment)
                 Next
